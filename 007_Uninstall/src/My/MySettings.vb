@@ -87,4 +87,15 @@ Namespace My
 
     End Class
 
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute()> _
+    Friend Module MySettingsProperty
+
+        <Global.System.ComponentModel.Design.HelpKeywordAttribute("My.Settings")> _
+        Friend ReadOnly Property Settings() As Global.Uninstall.My.MySettings
+            Get
+                Return Global.Uninstall.My.MySettings.Default
+            End Get
+        End Property
+    End Module
+
 End Namespace

@@ -1,0 +1,17 @@
+#!/usr/bin/env bash
+# Builds every part, stand-in and test project (build.proj), then runs all tests under Mono.
+# Prints one line "N passed, N failed" and exits non-zero when a test fails.
+set -e
+cd "$(dirname "$0")"
+source stubs/env.sh
+dotnet build build.proj -nologo -v q -clp:ErrorsOnly
+runner=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')xunit.runner.console/2.9.3/tools/net48/xunit.console.exe
+dlls=$(ls tests/*/bin/Debug/net48/*.Tests.dll 2>/dev/null || true)
+[ -n "$dlls" ] || { echo "0 passed, 0 failed"; exit 0; }
+rm -f test-results.xml
+xvfb-run -a mono "$runner" $dlls -noshadow -xml test-results.xml || true
+[ -f test-results.xml ] || { echo "0 passed, 1 failed"; exit 1; }
+read passed failed < <(grep -o '<assembly [^>]*' test-results.xml | awk '{ match($0, / passed="[0-9]+"/); p += substr($0, RSTART+9, RLENGTH-10); match($0, / failed="[0-9]+"/); f += substr($0, RSTART+9, RLENGTH-10) } END { print p+0, f+0 }')
+failed=$((failed + $(grep -c '<error ' test-results.xml || true)))
+echo "$passed passed, $failed failed"
+[ "$failed" -eq 0 ]
