@@ -86,11 +86,11 @@ Public Class Uninstall
         If Not Guid.TryParse(msiProductCode, productGuid) Then
             Exit Sub
         End If
-        ' The system directory path is quoted in case it contains spaces. Format "B" gives the
+        ' The file name goes apart from the arguments, so it needs no quotes. Format "B" gives the
         ' braced GUID form, and /qn /x removes the product with no Windows Installer UI.
         Dim MsiExecProcess As Process = _
-            Process.Start("""" & SystemDirectory & "\MsiExec.exe""", _
-                          "/qn /x " & productGuid.ToString("B"))
+            Process.Start(SystemDirectory & "\MsiExec.exe", _
+                          "/qn /x " & productGuid.ToString("B").ToUpper())
         ' WaitForExit returns True once MsiExec ends, so the loop wakes every
         ' Wait4Exit_TimeoutInterval milliseconds only to check for cancellation. Leaving the loop
         ' does not stop MsiExec.
