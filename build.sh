@@ -8,6 +8,11 @@ dotnet build build.proj -nologo -v q -clp:ErrorsOnly
 runner=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')xunit.runner.console/2.9.3/tools/net48/xunit.console.exe
 dlls=$(ls tests/*/bin/Debug/net48/*.Tests.dll 2>/dev/null || true)
 [ -n "$dlls" ] || { echo "0 passed, 0 failed"; exit 0; }
+# SMTP sink for the tests (stubs/SmtpSink): 127.0.0.1:2525, each message a file in $SMTP_SINK_DIR.
+export SMTP_SINK_DIR=${SMTP_SINK_DIR:-/tmp/smtp-sink}
+mono bin/SmtpSink.exe & sink=$!
+trap 'kill $sink 2>/dev/null || true' EXIT
+for i in $(seq 50); do (echo >/dev/tcp/127.0.0.1/2525) 2>/dev/null && break; sleep 0.1; done
 rm -f test-results.xml
 xvfb-run -a mono "$runner" $dlls -noshadow -xml test-results.xml || true
 [ -f test-results.xml ] || { echo "0 passed, 1 failed"; exit 1; }
