@@ -234,7 +234,7 @@ Public Class Reports
             ' report nodes get past this.
             If ReportTree.SelectedNode.Tag <> String.Empty Then
                 If File.Exists(String.Format(reportDotHtml, ReportTree.SelectedNode.Tag)) Then
-                    Process.Start("iexplore.exe", String.Format(reportDotHtml, ReportTree.SelectedNode.Tag))
+                    Process.Start("iexplore.exe", """" & String.Format(reportDotHtml, ReportTree.SelectedNode.Tag) & """")
                 Else
                     ' The folder is listed because it has a log, even though it has no
                     ' report.html.
