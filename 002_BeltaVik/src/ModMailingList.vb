@@ -1,6 +1,6 @@
 Imports System.IO
 Imports System.Data
-Imports System.Data.OleDb
+Imports OleDb
 
 
 Module ModMailingList

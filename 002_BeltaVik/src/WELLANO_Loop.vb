@@ -39,7 +39,7 @@ Public Class WELLANO_Loop
 
         ' component ActiveLock
         Dim oType As Type
-        oType = Type.GetTypeFromProgID("activelock1884.ActiveLock")
+        oType = CreateObject("activelock1884.ActiveLock").GetType()
 
         bxl = Activator.CreateInstance(oType)
 
