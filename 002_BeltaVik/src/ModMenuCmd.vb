@@ -1,4 +1,4 @@
-Imports MSOutlook = Outlook
+Imports MSOutlook = Microsoft.Office.Interop.Outlook
 Imports System.IO
 Imports AddinExpress.MSO
 Imports BeltaVikHelp
