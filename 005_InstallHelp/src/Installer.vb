@@ -125,7 +125,7 @@ Public Class Installer
         Try
             UnregisterDll(dllname)
             ' The uninstaller is started and not waited for. The DLL is unregistered first.
-            Process.Start("""" + Environment.SystemDirectory + "\MsiExec.exe""", "/x " + productcode)
+            Process.Start(Environment.SystemDirectory + "\MsiExec.exe", "/x " + productcode)
         Catch ex As Exception
             Log(String.Format("Uninstall productcode={0}", productcode))
             Log(ex.ToString)
@@ -173,7 +173,7 @@ Public Class Installer
         Dim res As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\App Paths\Outlook.exe", False)
         If Not IsNothing(res) Then
             ' A missing "Path" value yields just "\". A missing App Paths key returns Nothing,
-            ' which leaves StartOutlook with the bare quoted "outlook.exe".
+            ' which leaves StartOutlook with the bare "outlook.exe".
             Return res.GetValue("Path") & "\"
         Else
             Return Nothing
@@ -183,8 +183,7 @@ Public Class Installer
 
     Public Sub StartOutlook()
         Try
-            ' The quotes keep an install path that contains spaces together as one file name.
-            Process.Start("""" + GetOutlookInstallPath() + "outlook.exe""", "/Explorer")
+            Process.Start(GetOutlookInstallPath() + "outlook.exe", "/Explorer")
         Catch ex As Exception
             Log(ex.ToString())
             MessageBox.Show("Failed to launch Outlook.", appName, MessageBoxButtons.OK, MessageBoxIcon.Information)

@@ -1,0 +1,125 @@
+Imports System.IO
+Imports System.Runtime.InteropServices
+Imports Microsoft.Win32
+Imports Xunit
+Imports InstallHelp
+
+' Installer's switches, each through its own method, in a fresh current folder (install.log goes there).
+Public Class InstallerTests
+    Implements IDisposable
+    Const AddIn = "Software\Microsoft\Office\Outlook\AddIns\BeltaVik.Connect"
+    ReadOnly tmp As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "ih" & Guid.NewGuid().ToString("N"))).FullName
+    ReadOnly dll As String = GetType(InstallerTests).Assembly.Location
+    ReadOnly app As Installer
+    ReadOnly guard As New Timer With {.Interval = 500}
+
+    Sub New()
+        Environment.CurrentDirectory = tmp
+        app = New Installer
+        ' A job's error message box closes (the test then fails) instead of blocking the run.
+        AddHandler guard.Tick, Sub() If Application.OpenForms.Count > 0 Then Application.OpenForms(0).Close()
+        guard.Start()
+    End Sub
+
+    Sub Dispose() Implements IDisposable.Dispose
+        guard.Dispose()
+        Directory.Delete(tmp, True)
+    End Sub
+
+    ' regasm calls these for the public classes of this assembly (the /register job's effect).
+    <ComRegisterFunction> Public Shared Sub Reg(t As Type)
+        File.AppendAllText("com.txt", "reg " & t.Name & vbLf)
+    End Sub
+    <ComUnregisterFunction> Public Shared Sub Unreg(t As Type)
+        File.AppendAllText("com.txt", "unreg " & t.Name & vbLf)
+    End Sub
+
+    Private Function LogText() As String
+        app.Log("end") ' flushes
+        Using r As New StreamReader(New FileStream("install.log", FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
+            Return r.ReadToEnd()
+        End Using
+    End Function
+
+    <Fact> Sub MkdirAndMkudirCreateFolders()
+        app.MakeDir(tmp & "\a\b")
+        app.MakeUserDir(tmp & "\u")
+        Assert.True(Directory.Exists(Path.Combine(tmp, "a", "b")))
+        Assert.True(Directory.Exists(Path.Combine(tmp, "u", Environment.UserName)))
+    End Sub
+
+    <Fact> Sub RegisterAndUnregisterCallRegasm()
+        app.RegisterDll(dll)
+        app.UnregisterDll(dll)
+        app.RegisterDll("missing.dll")
+        Dim log = LogText()
+        Assert.Contains("RegisterDll - regasm.exe  /silent " & dll, log)
+        Assert.Contains("Types registered successfully", log)
+        Assert.Contains("UnregisterDll - regasm.exe  /unregister /silent " & dll, log)
+        Assert.Contains("Types un-registered successfully", log)
+        Assert.Contains("Unable to locate input assembly 'missing.dll'", log)
+        Assert.Equal("reg InstallerTests" & vbLf & "unreg InstallerTests" & vbLf, File.ReadAllText("com.txt"))
+    End Sub
+
+    <Fact> Sub ConnectSetsLoadBehaviorOnlyWhereTheAddInKeyExists()
+        Dim hadUserKey = Registry.CurrentUser.OpenSubKey(AddIn) IsNot Nothing
+        Dim hadMachineKey = Registry.LocalMachine.OpenSubKey(AddIn) IsNot Nothing
+        Registry.CurrentUser.CreateSubKey(AddIn).Close()
+        Try
+            app.ConnectAddIn("{00000000-0000-0000-0000-000000000001}", dll, False)
+            Assert.Equal(3, app.GetLoadBehaviour(Registry.CurrentUser))
+            Assert.Equal(hadMachineKey, Registry.LocalMachine.OpenSubKey(AddIn) IsNot Nothing)
+            Dim log = LogText()
+            Assert.Contains("RegisterDll - regasm.exe  /silent InstallHelp.Tests.dll", log)
+            Assert.Contains("HKLM Outlook Loadbehavior success", log)
+            Assert.Contains("HKCU Outlook Loadbehavior success", log)
+        Finally
+            If Not hadUserKey Then Registry.CurrentUser.DeleteSubKeyTree(AddIn, False)
+        End Try
+    End Sub
+
+    <Fact> Sub LoadBehaviourRoundTrip()
+        Dim root = Registry.CurrentUser.CreateSubKey("InstallHelpTest")
+        Try
+            app.SetLoadBehaviour(root)
+            Assert.Null(root.OpenSubKey(AddIn))
+            Assert.Equal(0, app.GetLoadBehaviour(root))
+            root.CreateSubKey(AddIn).Close()
+            app.SetLoadBehaviour(root, 2)
+            Assert.Equal(2, app.GetLoadBehaviour(root))
+        Finally
+            Registry.CurrentUser.DeleteSubKeyTree("InstallHelpTest", False)
+        End Try
+    End Sub
+
+    <Fact> Sub KillEndsProcessesOfThatName()
+        Dim name = "ihkill" & Process.GetCurrentProcess().Id
+        File.Copy("/bin/sleep", Path.Combine(tmp, name))
+        Shell("chmod +x " & Path.Combine(tmp, name), AppWinStyle.Hide, True)
+        Dim p = Process.Start(Path.Combine(tmp, name), "30")
+        app.Kill(name)
+        Assert.True(p.WaitForExit(3000))
+        Assert.Contains("[1 of 1] has exited", LogText())
+    End Sub
+
+    <Fact> Sub UninstallUnregistersThenStartsMsiExec()
+        Dim code = "{" & Guid.NewGuid().ToString() & "}"
+        Dim stubLog = If(Environment.GetEnvironmentVariable("STUB_LOG"), "/tmp/stubs.log")
+        app.Uninstall(code, dll)
+        Assert.Contains("Types un-registered successfully", LogText())
+        For i = 1 To 50
+            If File.Exists(stubLog) AndAlso File.ReadAllText(stubLog).Contains("MsiExec.exe /x " & code) Then Return
+            Threading.Thread.Sleep(100)
+        Next
+        Assert.Fail("MsiExec.exe /x " & code & " not started")
+    End Sub
+
+    <Fact> Sub RunbatRunsTheScript()
+        Dim bat = Path.Combine(tmp, "job.bat")
+        File.WriteAllText(bat, "#!/bin/sh" & vbLf & "echo ran > """ & tmp & "/ran""" & vbLf & "echo batch output" & vbLf)
+        Shell("chmod +x " & bat, AppWinStyle.Hide, True)
+        app.RunBatFile(bat)
+        Assert.True(File.Exists(Path.Combine(tmp, "ran")))
+        Assert.Contains("batch output", LogText())
+    End Sub
+End Class
