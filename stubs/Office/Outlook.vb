@@ -872,11 +872,15 @@ Namespace Microsoft.Office.Interop.Outlook
             End Get
         End Property
 
+        ' A new explorer on the folder; it joins the collection when it is displayed.
         Public Function Add(folder As Object, Optional displayMode As Object = Nothing) As Explorer
-            Dim e As New Explorer(Me) With {.CurrentFolder = folder}
-            list.Add(e)
-            Return e
+            Return New Explorer(Me) With {.CurrentFolder = folder}
         End Function
+
+        Friend Sub Show(e As Explorer)
+            list.Remove(e)
+            list.Add(e)
+        End Sub
 
         Friend Sub Remove(e As Explorer)
             list.Remove(e)
@@ -902,7 +906,9 @@ Namespace Microsoft.Office.Interop.Outlook
             Selection.List.Clear()
         End Sub
 
+        ' Shows the explorer: it joins Application.Explorers and becomes the active one.
         Public Sub Display()
+            owner.Show(Me)
         End Sub
 
         Public Sub Close()
