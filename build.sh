@@ -13,10 +13,10 @@ export SMTP_SINK_DIR=${SMTP_SINK_DIR:-/tmp/smtp-sink}
 mono bin/SmtpSink.exe & sink=$!
 trap 'kill $sink 2>/dev/null || true' EXIT
 for i in $(seq 50); do (echo >/dev/tcp/127.0.0.1/2525) 2>/dev/null && break; sleep 0.1; done
-rm -f test-results.xml
-xvfb-run -a mono "$runner" $dlls -noshadow -xml test-results.xml || true
-[ -f test-results.xml ] || { echo "0 passed, 1 failed"; exit 1; }
-read passed failed < <(grep -o '<assembly [^>]*' test-results.xml | awk '{ match($0, / passed="[0-9]+"/); p += substr($0, RSTART+9, RLENGTH-10); match($0, / failed="[0-9]+"/); f += substr($0, RSTART+9, RLENGTH-10) } END { print p+0, f+0 }')
-failed=$((failed + $(grep -c '<error ' test-results.xml || true)))
+results=$(mktemp -u --suffix=.xml)
+xvfb-run -a mono "$runner" $dlls -noshadow -xml $results || true
+[ -f $results ] || { echo "0 passed, 1 failed"; exit 1; }
+read passed failed < <(grep -o '<assembly [^>]*' $results | awk '{ match($0, / passed="[0-9]+"/); p += substr($0, RSTART+9, RLENGTH-10); match($0, / failed="[0-9]+"/); f += substr($0, RSTART+9, RLENGTH-10) } END { print p+0, f+0 }')
+failed=$((failed + $(grep -c '<error ' $results || true)))
 echo "$passed passed, $failed failed"
 [ "$failed" -eq 0 ]
