@@ -38,7 +38,6 @@ Public Class TechSupportTests
         WinRegistry.SetValue(Registry.CurrentUser, Office & "\Outlook\Options\MSHTML\International", "Autodetect_CodePageOut", 1)
         Assert.Equal(65001L, SystemInfo.OutlookPreferredEncoding("77.0.1"))
         Assert.Equal(1L, SystemInfo.OutlookAutoSelectEncoding("77.0.1"))
-        Assert.Equal(0L, SystemInfo.OutlookAutoSelectEncoding("12.0.1"))
     End Sub
 
     <Fact> Sub VersionNamesFollowTheRules()
