@@ -27,6 +27,7 @@ Module SmtpSink
             Dim r As New StreamReader(c.GetStream(), latin1)
             Dim w As New StreamWriter(c.GetStream(), latin1) With {.AutoFlush = True, .NewLine = vbCrLf}
             Dim from As String = "", rcpt As New List(Of String)
+            Try
             w.WriteLine("220 smtp-sink ready")
             Do
                 Dim line As String = r.ReadLine()
@@ -53,6 +54,9 @@ Module SmtpSink
                 ' EHLO, HELO, RSET, NOOP and the rest are simply accepted.
                 w.WriteLine("250 OK")
             Loop
+            Catch ex As IOException
+                ' A client that hangs up (the start-up probe of build.sh does) ends only its own session.
+            End Try
         End Using
     End Sub
 End Module
