@@ -128,7 +128,7 @@ Public Class Form1
                         selstring = "SELECT * FROM schedule WHERE run_status=" & 0 & " AND " _
                                             & "date <= " & DateTime.Now.Ticks.ToString
                     End If
-                    Dim da As New SQLite.SQLiteDataAdapter(selstring, connstring)
+                    Dim da As New Data.SQLite.SQLiteDataAdapter(selstring, connstring)
                     Dim dt As New DataTable("Task")
                     da.Fill(dt)
 
@@ -162,14 +162,14 @@ Public Class Form1
                                         TryCImage(status, imageValue)
                                     End If
 
-                                    ' Each argument is quoted for paths with spaces. Backslashes
-                                    ' become forward slashes, but only in the arguments, not in
-                                    ' the exe path.
+                                    ' Each argument is quoted for paths with spaces; the exe path
+                                    ' goes apart from them, unquoted and joined with "/" as well.
+                                    ' Backslashes in the arguments become forward slashes.
                                     Dim gomailcmd As String = " -s """ & session_path & "/beltavik.cfg" & """" _
                                         & " -p """ & "100" & """" _
                                         & " -i """ & dr("session") & Chr(34)
 
-                                    Process.Start("""" & ExecutingPath() & "\beltavik.exe""", gomailcmd.Replace("\", "/"))
+                                    Process.Start(ExecutingPath() & "/beltavik.exe", gomailcmd.Replace("\", "/"))
 
                                     CreateSentMailItem(schedule_path & "/beltavik.msg")
                                 End If
