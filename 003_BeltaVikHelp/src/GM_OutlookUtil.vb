@@ -331,12 +331,10 @@ Public Class GM_OutlookUtil
     End Function
 
     ''' <summary>
-    ''' GetTypeFromProgID returns Nothing for an unregistered ProgID, and CreateInstance then
-    ''' throws.
+    ''' An unregistered ProgID throws.
     ''' </summary>
     Public Shared Function CreateRedemptionInst(ByVal progId As String) As Object
-        Dim t As Type = Type.GetTypeFromProgID(progId)
-        CreateRedemptionInst = Activator.CreateInstance(t)
+        CreateRedemptionInst = CreateObject(progId)
     End Function
 
 End Class

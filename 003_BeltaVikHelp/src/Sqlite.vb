@@ -19,10 +19,14 @@ Friend Class Sqlite
         End If
     End Sub
 
-    Public Sub ExecuteSql(ByVal sql As String)
+    Public Sub ExecuteSql(ByVal sql As String, ParamArray values() As Object)
         Open()
         Dim cmd As SQLiteCommand = m_connection.CreateCommand
         cmd.CommandText = sql
+        ' One value a "?" in the SQL, in order.
+        For Each v As Object In values
+            cmd.Parameters.AddWithValue(Nothing, v)
+        Next
         cmd.ExecuteNonQuery()
         cmd.Dispose()
     End Sub
