@@ -121,7 +121,7 @@ Public Class ScheduleView
     End Sub
 
     ''' <summary>
-    ''' Removing a bound row marks its DataRow as Deleted but writes nothing. The database delete
+    ''' Deleting the bound row marks its DataRow as Deleted but writes nothing. The database delete
     ''' happens in ButtonSave_Click, and ButtonSave.Enabled signals that deletes are pending.
     ''' </summary>
     Friend Sub DeleteSchedule()
@@ -129,7 +129,7 @@ Public Class ScheduleView
             If Not IsNothing(r) Then
                 Dim fol As String = r.Cells("Schedule Path").Value
                 If IO.Directory.Exists(fol) Then IO.Directory.Delete(fol, True)
-                DataGridViewSchedule.Rows.Remove(r)
+                CType(r.DataBoundItem, DataRowView).Delete()
                 ButtonSave.Enabled = True
             End If
         Next
