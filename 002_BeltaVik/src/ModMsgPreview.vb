@@ -75,8 +75,8 @@ Module ModMsgPreview
 
         ' Column 0 is read as the zero-based attachment position and column 1 as the content id;
         ' this order must match Row(0) and Row(1) below.
-        aArgs(0) = &HE200003
-        aArgs(1) = &H370E001E
+        aArgs(0) = &HE210003
+        aArgs(1) = &H3712001E
         oTable.Columns = aArgs
 
         Dim oRedDest As Redemption.SafeMailItem = GM_OutlookUtil.CreateRedemptionInst("gm.GMMailItem")
@@ -99,7 +99,7 @@ Module ModMsgPreview
                     If oDestMail.HTMLBody.IndexOf(sCid) > 0 Then
                         iTag += 1
                         oDestMail.HTMLBody = oDestMail.HTMLBody.Replace(sCid, oAttachment.FileName)
-                        oRedAttachment.Fields(&H370E001E) = sCid
+                        oRedAttachment.Fields(&H3712001E) = sCid
                     End If
                 End If
 
