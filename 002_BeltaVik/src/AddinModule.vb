@@ -411,7 +411,7 @@ Partial Public Class AddinModule
             If IsNothing(result_views) Then
                 MessageBox.Show("No reports available", WELLANO_Config.runtime.title, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Else
-                Process.Start("iexplore.exe", result_views)
+                Process.Start("iexplore.exe", """" & result_views & """")
             End If
 
 

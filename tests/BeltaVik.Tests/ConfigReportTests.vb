@@ -83,6 +83,29 @@ Public Class ConfigReportTests
     End Sub
 
     <Fact>
+    Public Sub HostButtonsOpenTheWizardTheByDateDialogAndTheListing()
+        Dim m = TestHost.StartAddin()
+        Dim shown = TestHost.Answering(Sub()
+                                           m.ConfigWizardButton.PerformClick()
+                                           m.MenuConfigWizardButton.PerformClick()
+                                           m.MenuIConfigWizardButton.PerformClick()
+                                           m.RibbonTabConfigWizardButton.PerformClick()
+                                           m.MenuReportByDateButton.PerformClick()
+                                           m.RibbonTabReportByDateButton.PerformClick()
+                                       End Sub)
+        Assert.Equal({"Configuration Wizard", "Configuration Wizard", "Configuration Wizard", "Configuration Wizard", "Reports By Date", "Reports By Date"}, shown)
+        Dim log = Path.GetTempFileName()
+        Environment.SetEnvironmentVariable("STUB_LOG", log)
+        Session(WELLANO_Config.SessionPath, "010125a", "Spring offer")
+        m.RibbonTabViewReportListingsButton.PerformClick()
+        Dim until = Date.Now.AddSeconds(10)
+        Do While New FileInfo(log).Length = 0 AndAlso Date.Now < until
+            Threading.Thread.Sleep(100)
+        Loop
+        Assert.Equal("iexplore.exe " & WELLANO_Config.runtime.userPath & "\report.xml", File.ReadAllText(log).Trim())
+    End Sub
+
+    <Fact>
     Public Sub ListingNamesEachCampaignWithItsDateAndReportLink()
         Dim root = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
         Directory.CreateDirectory(root)
