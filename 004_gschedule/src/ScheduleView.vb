@@ -322,15 +322,15 @@ Public Class ScheduleView
         Dim cell As DataGridViewRow = DataGridViewSchedule.Rows(e.RowIndex)
         Select Case cell.Cells("Run Status").Value
             Case ScheduleStatus.Errorred
-                e.Value = My.Resources.mail_stopped
+                e.Value = My.Resources.mail_stopped.ToBitmap()
                 cell.Cells("Status").Style.Font = New Font("Verdana", 8, FontStyle.Bold)
                 cell.Cells("Status").Style.ForeColor = Color.Red
             Case ScheduleStatus.Done
-                e.Value = My.Resources.mail_sent
+                e.Value = My.Resources.mail_sent.ToBitmap()
                 cell.Cells("Status").Style.Font = New Font("Verdana", 8, FontStyle.Bold)
                 cell.Cells("Status").Style.ForeColor = Color.Green
             Case Else
-                e.Value = My.Resources.mail_closed
+                e.Value = My.Resources.mail_closed.ToBitmap()
                 cell.Cells("Status").Style.Font = New Font("Verdana", 8, FontStyle.Regular)
                 cell.Cells("Status").Style.ForeColor = Color.Black
         End Select
