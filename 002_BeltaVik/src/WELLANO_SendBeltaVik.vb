@@ -45,6 +45,24 @@ Public Class WELLANO_SendBeltaVik
         Return ""
     End Function
 
+    ''' <summary>
+    ''' The draft as dir\beltavik.eml with the sender, group, reply and header settings of config
+    ''' (the converter closes the draft); False when the converter refuses. Also used by Schedule.
+    ''' </summary>
+    Friend Shared Function SaveEml(ByVal oMail As Outlook.MailItem, ByVal dir As String, ByVal config As WELLANO_Config, ByVal saveAsSentItem As Boolean) As Boolean
+        Dim mailer As New WELLANO_Mail(oMail, oMail.EntryID, dir, WELLANO_Config.msgFileName)
+        mailer.ContentEncoding = config.ContentEncoding
+        mailer.From = mailer.GetFormattedEmail(config.m_senderName, config.m_senderEmail)
+        mailer.SentEmailTo = oMail.To
+        If config.BccMode Then mailer.ToEmail = config.m_mailGroupName
+        If Not String.IsNullOrEmpty(config.m_replyEmail) Then mailer.ReplyTo = config.m_replyEmail
+        If Not String.IsNullOrEmpty(config.m_mailHeaderComment) Then mailer.Comment = config.m_mailHeaderComment
+        If Not String.IsNullOrEmpty(config.m_mailHeaderKeyword) Then mailer.Keywords = config.m_mailHeaderKeyword
+        Dim converted As Boolean = mailer.MsgToEml(saveAsSentItem)
+        mailer.Dispose()
+        Return converted
+    End Function
+
     Public Sub StartSending(ByVal campaignName As String)
         Try
             If Not WELLANO_Config.Valid Then
@@ -62,17 +80,7 @@ Public Class WELLANO_SendBeltaVik
             ' The converter closes the draft, so it is saved first; a sent copy goes to Sent Items.
             Dim oMail As Outlook.MailItem = m_inspector.CurrentItem
             oMail.Save()
-            Dim mailer As New WELLANO_Mail(oMail, oMail.EntryID, sessionDir, WELLANO_Config.msgFileName)
-            mailer.ContentEncoding = config.ContentEncoding
-            mailer.From = mailer.GetFormattedEmail(config.m_senderName, config.m_senderEmail)
-            mailer.SentEmailTo = oMail.To
-            If config.BccMode Then mailer.ToEmail = config.m_mailGroupName
-            If Not String.IsNullOrEmpty(config.m_replyEmail) Then mailer.ReplyTo = config.m_replyEmail
-            If Not String.IsNullOrEmpty(config.m_mailHeaderComment) Then mailer.Comment = config.m_mailHeaderComment
-            If Not String.IsNullOrEmpty(config.m_mailHeaderKeyword) Then mailer.Keywords = config.m_mailHeaderKeyword
-            Dim converted As Boolean = mailer.MsgToEml(True)
-            mailer.Dispose()
-            If Not converted Then Exit Sub
+            If Not SaveEml(oMail, sessionDir, config, True) Then Exit Sub
 
             config.m_mailinglist = mailingList
             config.m_workingPath = sessionDir
@@ -87,7 +95,8 @@ Public Class WELLANO_SendBeltaVik
             End If
 
             Dim gomailcmd As String = " -s """ & sessionDir & "\beltavik.cfg""" & " -p ""100""" & " -i """ & session & """"
-            Process.Start(WELLANO_Config.ExecutingPath & "\beltavik.exe", gomailcmd.Replace("\", "/"))
+            ' Joined with "/" as for TechSupportInfo.exe: Mono finds the engine's libraries beside it then.
+            Process.Start(WELLANO_Config.ExecutingPath & "/beltavik.exe", gomailcmd.Replace("\", "/"))
         Catch ex As Exception
             MessageBox.Show(ex.Message, WELLANO_Config.runtime.title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             WELLANO_Config.runtime.log(ex.ToString)
