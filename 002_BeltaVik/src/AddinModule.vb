@@ -352,7 +352,7 @@ Partial Public Class AddinModule
 
     Private Sub MenuLocateReportFilesButton_Click(ByVal sender As Object) Handles MenuLocateReportFilesButton.Click
         Try
-            Process.Start("explorer", WELLANO_Config.SessionPath)
+            Process.Start("explorer", """" & WELLANO_Config.SessionPath & """")
         Catch ex As System.Exception
             MessageBox.Show(ex.Message, "BeltaVik", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             WELLANO_Config.runtime.log(ex.ToString)

@@ -21,10 +21,11 @@ Public Module TestHost
         Return d
     End Function
 
-    ' The add-in as the host loads it: an explorer open (unless not wanted), HostApplication set.
+    ' The add-in as the host loads it: one explorer open (none if not wanted), HostApplication set.
     Function StartAddin(Optional explorer As Boolean = True) As BeltaVik.AddinModule
         Dim app As New Outlook.Application
-        If explorer AndAlso app.Explorers.Count = 0 Then app.Explorers.Add(app.Session.GetDefaultFolder(Outlook.OlDefaultFolders.olFolderInbox)).Display()
+        Do While app.Explorers.Count > 0 : app.Explorers(1).Close() : Loop
+        If explorer Then app.Explorers.Add(app.Session.GetDefaultFolder(Outlook.OlDefaultFolders.olFolderInbox)).Display()
         Dim m As New BeltaVik.AddinModule
         m.HostApplication = app
         Return m
@@ -47,17 +48,27 @@ Public Module TestHost
     Function Answering(action As Action, Optional answer As Action(Of Form) = Nothing) As List(Of String)
         Dim shown As New List(Of String), seen As New HashSet(Of Form)
         Using t As New Timer With {.Interval = 200}
-            AddHandler t.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                       If f.Modal AndAlso seen.Add(f) Then
-                                           shown.Add(f.Text)
-                                           If answer Is Nothing Then f.Close() Else answer(f)
-                                       End If
-                                   Next
+            AddHandler t.Tick, Sub() ' the newest modal window only: one opened while another loads comes first
+                                   Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal)
+                                   If f IsNot Nothing AndAlso seen.Add(f) Then
+                                       shown.Add(f.Text)
+                                       If answer Is Nothing Then f.Close() Else answer(f)
+                                   End If
                                End Sub
             t.Start()
             action()
         End Using
         Return shown
     End Function
+
+    ' A message box's text (Mono's MessageBoxForm keeps it in msgbox_text); another window's title.
+    Function MessageText(f As Form) As String
+        Dim t = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Return If(t Is Nothing, f.Text, CStr(t.GetValue(f)))
+    End Function
+
+    ' Answers a message box with result (e.g. Yes), as its button would.
+    Sub Press(f As Form, result As DialogResult)
+        f.DialogResult = result
+    End Sub
 End Module
