@@ -5,40 +5,34 @@ Imports Microsoft.Win32
 Imports Xunit
 Imports gschedule
 
-' One scheduler (Form1) for all tests, as its named mutex allows one per process; its profile
-' (LocalApplicationData) and the Outlook stand-in's mailbox in a temp folder.
-Public Class SchedulerFixture
+' Each test runs the scheduler (Form1) on its own thread and closes it again, as its named mutex allows
+' one per process; its profile (LocalApplicationData) and the Outlook stand-in's mailbox in a temp folder.
+Public Class SchedulerTests
     Implements IDisposable
-    Public ReadOnly Tmp As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "gs" & Guid.NewGuid.ToString("N"))).FullName
+    Shared ReadOnly tmp As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "gs" & Guid.NewGuid.ToString("N"))).FullName
     ReadOnly saved As String() = {Environment.GetEnvironmentVariable("XDG_DATA_HOME"), Environment.GetEnvironmentVariable("OUTLOOK_STANDIN_STORE")}
-    Public ReadOnly Form As Form1
+    ReadOnly form As Form1, view As ScheduleView, conn As String
+    ReadOnly port As String = If(Environment.GetEnvironmentVariable("SMTP_SINK_PORT"), "2525")
 
     Sub New()
-        Environment.SetEnvironmentVariable("XDG_DATA_HOME", Path.Combine(Tmp, "data"))
-        Environment.SetEnvironmentVariable("OUTLOOK_STANDIN_STORE", Path.Combine(Tmp, "store"))
-        Form = New Form1
-        Form.WatchTimer.Stop() ' the tests tick by hand
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", Path.Combine(tmp, "data"))
+        Environment.SetEnvironmentVariable("OUTLOOK_STANDIN_STORE", Path.Combine(tmp, "store"))
+        form = New Form1
+        form.WatchTimer.Stop() ' the tests tick by hand
+        view = form.Controls.OfType(Of ScheduleView).Single
+        conn = "Data Source=" & Path.Combine(Form1.appLog.userPath, "beltavik.db")
+        Sql("DELETE FROM schedule")
     End Sub
 
     Sub Dispose() Implements IDisposable.Dispose
-        Form.WatchTimer.Stop()
-        Form.Dispose()
-        CType(GetType(Form1).GetField("m", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), Threading.Mutex).Close()
+        form.NotifyIcon1.Visible = False ' a tray icon left to its finalizer hangs Mono at unload
+        form.Dispose()
+        With CType(GetType(Form1).GetField("m", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), Threading.Mutex)
+            .ReleaseMutex() ' Mono keeps a mutex its thread owns, and its name, past Close
+            .Close()
+        End With
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", saved(0))
         Environment.SetEnvironmentVariable("OUTLOOK_STANDIN_STORE", saved(1))
-    End Sub
-End Class
-
-Public Class SchedulerTests
-    Implements IClassFixture(Of SchedulerFixture)
-    ReadOnly fx As SchedulerFixture, view As ScheduleView
-    ReadOnly conn As String = "Data Source=" & Path.Combine(Form1.appLog.userPath, "beltavik.db")
-    ReadOnly port As String = If(Environment.GetEnvironmentVariable("SMTP_SINK_PORT"), "2525")
-
-    Sub New(f As SchedulerFixture)
-        fx = f
-        view = fx.Form.Controls.OfType(Of ScheduleView).Single
-        Sql("DELETE FROM schedule")
     End Sub
 
     Private Function Sql(text As String, ParamArray values As Object()) As Object
@@ -54,10 +48,10 @@ Public Class SchedulerTests
     ' A schedule as the add-in's Send Later leaves it: beltavik.msg, beltavik.eml, the session file
     ' encrypted under the row's session as beltavik.job, and a Waiting row. Returns the row id.
     Private Function AddSchedule(due As Date, subject As String) As Integer
-        Dim session = Guid.NewGuid.ToString("N"), dir = Path.Combine(fx.Tmp, "schedule", session)
-        Dim sessionPath = Path.Combine(fx.Tmp, "sessions", session)
+        Dim session = Guid.NewGuid.ToString("N"), dir = Path.Combine(tmp, "schedule", session)
+        Dim sessionPath = Path.Combine(tmp, "sessions", session)
         Directory.CreateDirectory(dir)
-        File.WriteAllText(Path.Combine(fx.Tmp, "list.txt"), "b@example.com")
+        File.WriteAllText(Path.Combine(tmp, "list.txt"), "b@example.com")
         Dim m As Outlook.MailItem = New Outlook.Application().CreateItem(Outlook.OlItemType.olMailItem)
         m.Subject = subject : m.To = "b@example.com" : m.HTMLBody = "<p>Hello</p>"
         m.SaveAs(Path.Combine(dir, "beltavik.msg"))
@@ -73,7 +67,7 @@ Public Class SchedulerTests
     End Function
 
     Private Function CfgText(sessionPath As String) As String
-        Return "DISTRIBUTION FILE=" & Path.Combine(fx.Tmp, "list.txt") & vbCrLf & "BCC MODE=0" & vbCrLf & "MESSAGE FILE=" & sessionPath & "/beltavik.eml" & vbCrLf & "HOST=127.0.0.1," & port & ",," & vbCrLf
+        Return "DISTRIBUTION FILE=" & Path.Combine(tmp, "list.txt") & vbCrLf & "BCC MODE=0" & vbCrLf & "MESSAGE FILE=" & sessionPath & "/beltavik.eml" & vbCrLf & "HOST=127.0.0.1," & port & ",," & vbCrLf
     End Function
 
     Private Function Row(id As Integer, column As String) As String
@@ -81,7 +75,7 @@ Public Class SchedulerTests
     End Function
 
     Private Sub Tick()
-        GetType(Form1).GetMethod("WatchTimer_Tick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(fx.Form, {Nothing, EventArgs.Empty})
+        GetType(Form1).GetMethod("WatchTimer_Tick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, {Nothing, EventArgs.Empty})
     End Sub
 
     ' The trial as ModPicture keeps it: first use daysAgo days back (hidden item and act table),
@@ -153,7 +147,7 @@ Public Class SchedulerTests
         Registry.CurrentUser.CreateSubKey(Form1.sKey).Close()
         Dim value = Function() Registry.CurrentUser.OpenSubKey(Form1.sKey).GetValue("BeltaVik Scheduler")
         Dim exe = """" & Path.GetDirectoryName(GetType(Form1).Assembly.Location) & "\gschedule.exe"""
-        Dim item = fx.Form.RunAtWinStartMenuItem
+        Dim item = form.RunAtWinStartMenuItem
         item.Checked = True
         item.PerformClick()
         Assert.Equal({False, Nothing}, {Global.gschedule.My.Settings.RunAtWindowsStartup, value()})
