@@ -5,8 +5,8 @@ Imports Microsoft.Win32
 Imports Xunit
 Imports gschedule
 
-' Each test runs the scheduler (Form1) on its own thread and closes it again, as its named mutex allows
-' one per process; its profile (LocalApplicationData) and the Outlook stand-in's mailbox in a temp folder.
+' Each test opens the scheduler (Form1) and closes it again, as its named mutex allows one per process;
+' its profile (LocalApplicationData) and the Outlook stand-in's mailbox in a temp folder.
 Public Class SchedulerTests
     Implements IDisposable
     Shared ReadOnly tmp As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "gs" & Guid.NewGuid.ToString("N"))).FullName
