@@ -354,7 +354,8 @@ Public Class FormManageMailingList
 
         Dim n As Integer
 
-        For Each Row In RemDuplicateListView.Rows
+        ' Rows are removed inside the loop, so it walks a copy of the row list.
+        For Each Row In New ArrayList(RemDuplicateListView.Rows)
             [rem] = Trim(Row.Cells(0).Value)
             Dim Code As String = String.Format("[F1] LIKE '{0}'", [rem].Replace("'", "''"))
             Dim found() As DataRow = Table.Select(Code)

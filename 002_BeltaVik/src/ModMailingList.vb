@@ -31,8 +31,8 @@ Module ModMailingList
 
 
     Function GetMailingListSize(ByRef hasHeader As Boolean, ByVal mailingListFile As String) As Integer
-        ' Errors are swallowed. If the query fails, i keeps 0 and the function returns 0, or -1
-        ' when a header was detected.
+        ' Errors are swallowed. If the query fails, i keeps 0 and the function returns 0. With a
+        ' header the text driver leaves the header row out of COUNT(*).
         On Error Resume Next
         Dim adapter As OleDbDataAdapter
         Dim sDir As String
@@ -74,10 +74,6 @@ Module ModMailingList
 
         Dim dr As DataRow = table.Rows(0)
         Dim i As Integer = Integer.Parse(dr(0))
-        ' With a header the count is reduced by one, e.g. a COUNT(*) of 101 gives 100.
-        If bHasHeader = "Yes" Then
-            i -= 1
-        End If
 
         Return i
 

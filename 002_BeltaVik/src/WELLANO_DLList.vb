@@ -14,7 +14,7 @@ Public Class WELLANO_DLList
                           ByVal cmdDropDown As AddinExpress.MSO.ADXCommandBarDropDownList)
     m_outlookApp = outlookApp
     m_frequentPhaseDropDown = cmdDropDown
-    m_pickDL = New BeltaVikHelp.GM_FrmOutlookFolder(outlookApp, BeltaVikHelp.GM_FrmOutlookFolder.views.emailExplorerView)
+    m_pickDL = New BeltaVikHelp.GM_FrmOutlookFolder(outlookApp, BeltaVikHelp.GM_FrmOutlookFolder.views.distlist)
     With m_pickDL
       .Text = "Select One Distribution List"
       .TextInfo.Text = My.Settings.INFO_DISTLIST
@@ -140,7 +140,7 @@ Public Class WELLANO_DLList2007
                           ByVal cmdDropDown As AddinExpress.MSO.ADXRibbonDropDown)
     m_outlookApp = outlookApp
     m_frequentPhaseDropDown = cmdDropDown
-    m_pickDL = New BeltaVikHelp.GM_FrmOutlookFolder(outlookApp, BeltaVikHelp.GM_FrmOutlookFolder.views.emailExplorerView)
+    m_pickDL = New BeltaVikHelp.GM_FrmOutlookFolder(outlookApp, BeltaVikHelp.GM_FrmOutlookFolder.views.distlist)
     With m_pickDL
       .Text = "Select One Distribution List"
       .TextInfo.Text = My.Settings.INFO_DISTLIST
