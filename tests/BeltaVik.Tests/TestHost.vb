@@ -11,13 +11,13 @@ Imports Xunit
 Public Module TestHost
     ' A fresh temp folder holds the Outlook stand-in's mailbox and the user's LocalApplicationData
     ' (the add-in's user folder, database and settings). The install folder (App Paths\beltavik.exe
-    ' "Path", where config.xml, report.xsl and tpl.oft are copied from) is this folder's if unset.
+    ' "Path", where config.xml, report.xsl and tpl.oft are copied from) is this folder's if it has none.
     Function Fresh() As String
         Dim d = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "bv" & Guid.NewGuid().ToString("N"))).FullName
         Environment.SetEnvironmentVariable("OUTLOOK_STANDIN_STORE", Path.Combine(d, "store"))
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", Path.Combine(d, "data"))
         Const appPaths = "HKEY_LOCAL_MACHINE\Software\Microsoft\Windows\CurrentVersion\App Paths\beltavik.exe"
-        If Registry.GetValue(appPaths, "Path", Nothing) Is Nothing Then Registry.SetValue(appPaths, "Path", AppDomain.CurrentDomain.BaseDirectory)
+        If Not File.Exists(Path.Combine(CStr(Registry.GetValue(appPaths, "Path", "")), "config.xml")) Then Registry.SetValue(appPaths, "Path", AppDomain.CurrentDomain.BaseDirectory)
         Return d
     End Function
 
@@ -48,8 +48,8 @@ Public Module TestHost
     Function Answering(action As Action, Optional answer As Action(Of Form) = Nothing) As List(Of String)
         Dim shown As New List(Of String), seen As New HashSet(Of Form)
         Using t As New Timer With {.Interval = 200}
-            AddHandler t.Tick, Sub() ' the newest modal window only: one opened while another loads comes first
-                                   Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal)
+            AddHandler t.Tick, Sub() ' the newest modal window not yet answered: one opened while another loads comes first
+                                   Dim f = Application.OpenForms.Cast(Of Form).Reverse().FirstOrDefault(Function(x) x.Modal AndAlso Not seen.Contains(x))
                                    If f IsNot Nothing AndAlso seen.Add(f) Then
                                        shown.Add(f.Text)
                                        If answer Is Nothing Then f.Close() Else answer(f)
