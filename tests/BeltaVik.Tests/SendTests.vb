@@ -6,6 +6,8 @@ Imports BeltaVik
 ' Issue 14: send now (engine beltavik.exe to the SMTP sink), send test e-mail, send with Outlook and
 ' preview, each from its button on a draft in the host's stand-ins.
 Public Class SendTests
+    Implements IDisposable
+    ReadOnly answered As New List(Of Form)
     ReadOnly tmp As String = TestHost.Fresh()
     ReadOnly token As String = Guid.NewGuid().ToString("N").Substring(0, 10)
     ReadOnly m As AddinModule
@@ -13,11 +15,20 @@ Public Class SendTests
 
     Sub New()
         m = TestHost.StartAddin(False)
+        ' The trial's first run counter is drawn at random (a draw of the top value closes the trial
+        ' at once): a fixed seed keeps the runs repeatable.
+        Rnd(-1) : Randomize(1)
         m.RaiseStartupComplete(m.HostApplication)
         WELLANO_Config.Valid = True
         Dim c As WELLANO_Config = WELLANO_Config.Deserialize()
         c.m_senderEmail = "sender@example.com"
         c.Serialize()
+    End Sub
+
+    ' The dialogs answered are disposed, as a Using block would: Mono's finalizer of a closed dialog
+    ' can end the test run.
+    Sub Dispose() Implements IDisposable.Dispose
+        answered.ForEach(Sub(f) f.Dispose())
     End Sub
 
     Private Function List(name As String, ParamArray lines() As String) As String
@@ -30,6 +41,7 @@ Public Class SendTests
         TestHost.NewMail(m, [to], html).CurrentItem.Subject = "Offer " & token
         TestHost.Answering(button, Sub(f)
                                        If TypeOf f Is FormInput Then CType(f, FormInput).TextBoxInput.Text = "Spring " & token
+                                       answered.Add(f)
                                        f.Close()
                                    End Sub)
     End Sub
@@ -85,6 +97,7 @@ Public Class SendTests
         TestHost.NewMail(m, Path.Combine(tmp, "missing.txt"))
         TestHost.Answering(AddressOf m.SendBeltaVikRibbonButton.PerformClick, Sub(f)
                                                                                    If TypeOf f Is FormMessageBox Then info = CType(f, FormMessageBox).info.Text
+                                                                                   answered.Add(f)
                                                                                    f.Close()
                                                                                End Sub)
         Assert.StartsWith("Path not found. The distribution file/list is invalid.", info)
