@@ -15,9 +15,6 @@ Public Class SendTests
 
     Sub New()
         m = TestHost.StartAddin(False)
-        ' The trial's first run counter is drawn at random (a draw of the top value closes the trial
-        ' at once): a fixed seed keeps the runs repeatable.
-        Rnd(-1) : Randomize(1)
         m.RaiseStartupComplete(m.HostApplication)
         WELLANO_Config.Valid = True
         Dim c As WELLANO_Config = WELLANO_Config.Deserialize()

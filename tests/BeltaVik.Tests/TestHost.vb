@@ -23,6 +23,7 @@ Public Module TestHost
 
     ' The add-in as the host loads it: one explorer open (none if not wanted), HostApplication set.
     Function StartAddin(Optional explorer As Boolean = True) As BeltaVik.AddinModule
+        Rnd(-1) : Randomize(1) ' the trial's first run counter is drawn at random (its top value closes the trial at once)
         Dim app As New Outlook.Application
         Do While app.Explorers.Count > 0 : app.Explorers(1).Close() : Loop
         If explorer Then app.Explorers.Add(app.Session.GetDefaultFolder(Outlook.OlDefaultFolders.olFolderInbox)).Display()
@@ -58,6 +59,8 @@ Public Module TestHost
             t.Start()
             action()
         End Using
+        ' Disposed as a Using block would: Mono's finalizer of a closed, undisposed dialog can end the run.
+        For Each f In seen : f.Dispose() : Next
         Return shown
     End Function
 
