@@ -8,6 +8,8 @@ dotnet build build.proj -nologo -v q -clp:ErrorsOnly
 runner=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')xunit.runner.console/2.9.3/tools/net48/xunit.console.exe
 dlls=$(ls tests/*/bin/Debug/net48/*.Tests.dll 2>/dev/null || true)
 [ -n "$dlls" ] || { echo "0 passed, 0 failed"; exit 0; }
+# The install step of the README: the add-in's data files are found through the engine's App Paths entry.
+mono bin/reg.exe add "HKLM\Software\Microsoft\Windows\CurrentVersion\App Paths\beltavik.exe" /v Path /d "$PWD/bin/" >/dev/null
 # SMTP sink for the tests (stubs/SmtpSink): 127.0.0.1:2525, each message a file in $SMTP_SINK_DIR.
 export SMTP_SINK_DIR=${SMTP_SINK_DIR:-/tmp/smtp-sink}
 mono bin/SmtpSink.exe & sink=$!
