@@ -6,8 +6,6 @@ Imports BeltaVik
 ' Issue 14: send now (engine beltavik.exe to the SMTP sink), send test e-mail, send with Outlook and
 ' preview, each from its button on a draft in the host's stand-ins.
 Public Class SendTests
-    Implements IDisposable
-    ReadOnly answered As New List(Of Form)
     ReadOnly tmp As String = TestHost.Fresh()
     ReadOnly token As String = Guid.NewGuid().ToString("N").Substring(0, 10)
     ReadOnly m As AddinModule
@@ -22,12 +20,6 @@ Public Class SendTests
         c.Serialize()
     End Sub
 
-    ' The dialogs answered are disposed, as a Using block would: Mono's finalizer of a closed dialog
-    ' can end the test run.
-    Sub Dispose() Implements IDisposable.Dispose
-        answered.ForEach(Sub(f) f.Dispose())
-    End Sub
-
     Private Function List(name As String, ParamArray lines() As String) As String
         File.WriteAllLines(Path.Combine(tmp, name), lines)
         Return Path.Combine(tmp, name)
@@ -38,7 +30,6 @@ Public Class SendTests
         TestHost.NewMail(m, [to], html).CurrentItem.Subject = "Offer " & token
         TestHost.Answering(button, Sub(f)
                                        If TypeOf f Is FormInput Then CType(f, FormInput).TextBoxInput.Text = "Spring " & token
-                                       answered.Add(f)
                                        f.Close()
                                    End Sub)
     End Sub
@@ -94,8 +85,7 @@ Public Class SendTests
         TestHost.NewMail(m, Path.Combine(tmp, "missing.txt"))
         TestHost.Answering(AddressOf m.SendBeltaVikRibbonButton.PerformClick, Sub(f)
                                                                                    If TypeOf f Is FormMessageBox Then info = CType(f, FormMessageBox).info.Text
-                                                                                   answered.Add(f)
-                                                                                   f.Close()
+                                                                                                                               f.Close()
                                                                                End Sub)
         Assert.StartsWith("Path not found. The distribution file/list is invalid.", info)
         Assert.Empty(Directory.GetDirectories(WELLANO_Config.SessionPath))
