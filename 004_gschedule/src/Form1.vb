@@ -197,7 +197,7 @@ Public Class Form1
         RunAtWinStartMenuItem.Checked = Not RunAtWinStartMenuItem.Checked
         My.Settings.RunAtWindowsStartup = RunAtWinStartMenuItem.Checked
 
-        Dim RegKey As RegistryKey = Registry.CurrentUser.OpenSubKey(sKey, True)
+        Dim RegKey As RegistryKey = Registry.CurrentUser.CreateSubKey(sKey)
 
         If Not IsNothing(RegKey) Then
             If RunAtWinStartMenuItem.Checked Then

@@ -9,7 +9,7 @@ Imports Microsoft.Win32
 Public Class Installer
     Private Const logfile As String = "install.log"
     Private Const appName As String = "BeltaVik"
-    Private Const addinName As String = "BeltaVik.Connect"
+    Private Const addinName As String = "BeltaVik.AddinModule"
     Private Const officeAddIn As String = "Software\Microsoft\Office\Outlook\AddIns\" + addinName
     Private Const loadBehaviour As String = "LoadBehavior"
     Private Const loadAtStartup As Integer = 3

@@ -119,10 +119,10 @@ Public Class FormTechSupport
         Dim filePath As String = String.Format("{0}/../{1}", sessionFolderPath, "support.html")
 
         Dim TextWriter As New System.IO.StreamWriter(filePath)
-        ' The folder of the running assembly; beltavik.dll and install.log are looked for there.
+        ' The folder of the running assembly; BeltaVik.dll and install.log are looked for there.
         Dim installPath As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location)
 
-        Dim dllPath As String = installPath & "/beltavik.dll"
+        Dim dllPath As String = installPath & "/BeltaVik.dll"
         Dim productName As String = SystemInfo.GetProductName(dllPath)
 
 

@@ -7,7 +7,7 @@ Imports InstallHelp
 ' Installer's switches, each through its own method, in a fresh current folder (install.log goes there).
 Public Class InstallerTests
     Implements IDisposable
-    Const AddIn = "Software\Microsoft\Office\Outlook\AddIns\BeltaVik.Connect"
+    Const AddIn = "Software\Microsoft\Office\Outlook\AddIns\BeltaVik.AddinModule" ' the add-in's ProgId, the key the host reads
     ReadOnly tmp As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "ih" & Guid.NewGuid().ToString("N"))).FullName
     ReadOnly dll As String = GetType(InstallerTests).Assembly.Location
     ReadOnly app As Installer
@@ -64,10 +64,12 @@ Public Class InstallerTests
     <Fact> Sub ConnectSetsLoadBehaviorOnlyWhereTheAddInKeyExists()
         Dim hadUserKey = Registry.CurrentUser.OpenSubKey(AddIn) IsNot Nothing
         Dim hadMachineKey = Registry.LocalMachine.OpenSubKey(AddIn) IsNot Nothing
-        Registry.CurrentUser.CreateSubKey(AddIn).Close()
+        Using k = Registry.CurrentUser.CreateSubKey(AddIn)
+            k.SetValue("LoadBehavior", 2) ' disabled by Outlook
+        End Using
         Try
             app.ConnectAddIn("{00000000-0000-0000-0000-000000000001}", dll, False)
-            Assert.Equal(3, app.GetLoadBehaviour(Registry.CurrentUser))
+            Assert.Equal(3, Registry.CurrentUser.OpenSubKey(AddIn).GetValue("LoadBehavior"))
             Assert.Equal(hadMachineKey, Registry.LocalMachine.OpenSubKey(AddIn) IsNot Nothing)
             Dim log = LogText()
             Assert.Contains("RegisterDll - regasm.exe  /silent InstallHelp.Tests.dll", log)

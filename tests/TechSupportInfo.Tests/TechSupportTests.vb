@@ -93,7 +93,9 @@ Public Class TechSupportTests
             Application.DoEvents()
         Loop
         Dim report = IO.File.ReadAllText(Path.Combine(tmp, "TelmeVio", "prof", "support.html"))
-        For Each s In {"Product Id: P-1", "Outlook 2007", "COMAddIns: ", "Installed Applications", "Running Applications"}
+        ' The first row names the add-in (BeltaVik.dll beside the program) with its version.
+        Assert.Matches("^<HTML><BODY>\r?\n<BR>BeltaVik Standard Edition \d+\.\d+\.\d+\.\d+\r?\n", report)
+        For Each s In {"TelmeVio\BeltaVik Standard Edition", "Product Id: P-1", "Outlook 2007", "COMAddIns: ", "Installed Applications", "Running Applications"}
             Assert.Contains(s, report)
         Next
 

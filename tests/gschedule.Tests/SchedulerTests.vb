@@ -144,15 +144,14 @@ Public Class SchedulerTests
     End Sub
 
     <Fact> Sub RunAtStartupTogglesRunKeyAndSetting()
-        Registry.CurrentUser.CreateSubKey(Form1.sKey).Close()
+        Registry.CurrentUser.DeleteSubKeyTree(Form1.sKey, False) ' a fresh profile has no Run key
         Dim value = Function() Registry.CurrentUser.OpenSubKey(Form1.sKey).GetValue("BeltaVik Scheduler")
         Dim exe = """" & Path.GetDirectoryName(GetType(Form1).Assembly.Location) & "\gschedule.exe"""
         Dim item = form.RunAtWinStartMenuItem
-        item.Checked = True
-        item.PerformClick()
-        Assert.Equal({False, Nothing}, {Global.gschedule.My.Settings.RunAtWindowsStartup, value()})
+        item.Checked = False
         item.PerformClick()
         Assert.Equal({True, exe}, {Global.gschedule.My.Settings.RunAtWindowsStartup, value()})
-        Registry.CurrentUser.OpenSubKey(Form1.sKey, True).DeleteValue("BeltaVik Scheduler")
+        item.PerformClick()
+        Assert.Equal({False, Nothing}, {Global.gschedule.My.Settings.RunAtWindowsStartup, value()})
     End Sub
 End Class
