@@ -42,6 +42,8 @@ Public Class Form1
 
         m_scheduleCtrl = New ScheduleView(m_dbPath)
         m_scheduleCtrl.Dock = DockStyle.Fill
+        ' Its size is the form's less the margin (Paint and Resize below), not its children's extent.
+        m_scheduleCtrl.AutoSize = False
         m_scheduleCtrl.Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right
         Me.Controls.Add(m_scheduleCtrl)
 
