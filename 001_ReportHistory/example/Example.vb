@@ -3,7 +3,7 @@
 Module Example
     <STAThread>
     Sub Main(ByVal args As String())
-        Dim window As New Form With {.Text = "Report history - " & args(0), .ClientSize = New Size(507, 392)}
+        Dim window As New Form With {.Text = "Report history - " & args(0), .AutoSize = True}
         window.Controls.Add(New ReportHistory.Reports(args(0)))
         Application.Run(window)
     End Sub
