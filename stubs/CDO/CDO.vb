@@ -89,7 +89,7 @@ Public Class Message
         Dim mime As New MimeMessage()
         mime.Headers.RemoveAll(HeaderId.From) ' a new MimeMessage holds an empty From; CDO writes none
         Dim headerCharset As String = If(m_root.Charset, "utf-8")
-        mime.Headers.Replace(HeaderId.Subject, Encoding.GetEncoding(headerCharset), Subject)
+        mime.Headers.Replace(HeaderId.Subject, Encoding.GetEncoding(headerCharset), If(Subject, "")) ' CDO takes an unset subject as empty
         For Each f As Field In Fields.All
             If f.Value Is Nothing OrElse f.HeaderName Is Nothing Then Continue For
             mime.Headers.Replace(f.HeaderName, Encoding.GetEncoding(headerCharset), f.HeaderValue)

@@ -773,8 +773,8 @@ Namespace Microsoft.Office.Interop.Outlook
 
         Private Sub Paste()
             Dim text As String = Clipboard.GetText()
-            Dim html As String = item.HTMLBody
-            If EditorType = OlEditorType.olEditorHTML AndAlso Not String.IsNullOrEmpty(html) Then
+            Dim html As String = If(item.HTMLBody, "")
+            If EditorType = OlEditorType.olEditorHTML Then
                 Dim i As Integer = html.LastIndexOf("</body>", StringComparison.OrdinalIgnoreCase)
                 text = WebUtility.HtmlEncode(text)
                 item.HTMLBody = If(i < 0, html & text, html.Insert(i, text))

@@ -139,7 +139,7 @@ Public Class AddinJobsTests
         Dim log = Path.Combine(tmp, "stubs.log")
         Environment.SetEnvironmentVariable("STUB_LOG", log)
         m.RibbonTabLocateReportFilesButton.PerformClick()
-        Assert.Equal("explorer " & WELLANO_Config.SessionPath, WaitForFile(log))
+        Assert.Equal("explorer " & WELLANO_Config.SessionPath.Replace("\", "/"), WaitForFile(log))
     End Sub
 
     <Fact> Sub DeleteAllReportsEmptiesTheSessionFolder()

@@ -102,7 +102,7 @@ Public Class ConfigReportTests
         Do While New FileInfo(log).Length = 0 AndAlso Date.Now < until
             Threading.Thread.Sleep(100)
         Loop
-        Assert.Equal("iexplore.exe " & WELLANO_Config.runtime.userPath & "\report.xml", File.ReadAllText(log).Trim())
+        Assert.Equal("iexplore.exe " & WELLANO_Config.runtime.userPath & "/report.xml", File.ReadAllText(log).Trim())
     End Sub
 
     <Fact>

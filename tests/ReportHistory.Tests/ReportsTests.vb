@@ -86,6 +86,6 @@ Public Class ReportsTests
         Do While New FileInfo(log).Length = 0 AndAlso Date.Now < until
             Threading.Thread.Sleep(100)
         Loop
-        Assert.Equal("iexplore.exe " & dir & "\report.html", File.ReadAllText(log).Trim())
+        Assert.Equal("iexplore.exe " & dir & "/report.html", File.ReadAllText(log).Trim())
     End Sub
 End Class
