@@ -237,6 +237,7 @@ Public Class Form1
             Log("User closes form, but still running in system tray")
         Else
             Log("Good Bye")
+            NotifyIcon1.Dispose()
         End If
     End Sub
 

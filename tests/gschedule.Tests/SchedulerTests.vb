@@ -130,6 +130,13 @@ Public Class SchedulerTests
         Dim id = AddSchedule(Date.Now.AddHours(1), "To delete"), dir = Row(id, "schedule_path")
         Dim grid = view.DataGridViewSchedule
         grid.Rows(0).Selected = True
+        AnsweringYes(Sub() GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(view.ButtonDelete, {EventArgs.Empty}))
+        Assert.False(Directory.Exists(dir))
+        Assert.Equal(0L, Sql("SELECT count(*) FROM schedule"))
+    End Sub
+
+    ' Runs action while each modal box it opens is answered Yes.
+    Private Sub AnsweringYes(action As Action)
         Dim yes As New Timer With {.Interval = 200}
         AddHandler yes.Tick, Sub()
                                  For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
@@ -137,10 +144,19 @@ Public Class SchedulerTests
                                  Next
                              End Sub
         yes.Start()
-        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(view.ButtonDelete, {EventArgs.Empty})
+        action()
         yes.Dispose()
-        Assert.False(Directory.Exists(dir))
-        Assert.Equal(0L, Sql("SELECT count(*) FROM schedule"))
+    End Sub
+
+    ' Exit > Yes closes the running scheduler for good: the icon leaves the tray on the UI thread,
+    ' not in a finalizer at process end.
+    <Fact> Sub ExitYesSaysGoodByeAndDisposesTrayIcon()
+        Dim since = Date.Now.Ticks, disposed = False
+        AddHandler form.NotifyIcon1.Disposed, Sub() disposed = True
+        Dim window = form.Handle ' a window to close, as the program's start has
+        form.WatchTimer.Start()
+        AnsweringYes(AddressOf form.ExitToolStripMenuItem.PerformClick)
+        Assert.Equal({1L, True}, {Sql("SELECT count(*) FROM log WHERE message='Good Bye' AND date>=@p0", since), disposed})
     End Sub
 
     <Fact> Sub RunAtStartupTogglesRunKeyAndSetting()
