@@ -339,7 +339,7 @@ Public Class Installer
 
 
     Public Function GetLoadBehaviour(ByVal root As Microsoft.Win32.RegistryKey) As Integer
-        Dim addinKey As RegistryKey = root.OpenSubKey(officeAddIn, True)
+        Dim addinKey As RegistryKey = root.OpenSubKey(officeAddIn, False)
         Dim result As Integer
         If Not IsNothing(addinKey) Then
             ' A missing value converts to 0, and a missing key also leaves the result at 0.
