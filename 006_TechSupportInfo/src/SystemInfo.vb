@@ -313,7 +313,7 @@ Public Class SystemInfo
     Public Shared Function GetEmailFormat(ByVal OutlookVersion As String) As String
 
         Dim KeyString As String = String.Format("Software\Microsoft\Office\{0}.0\Outlook\Options\Mail", Val(OutlookVersion))
-        Dim EditorPreference As String = CStr(WinRegistry.GetValue(Microsoft.Win32.Registry.CurrentUser, KeyString, "EditorPreference"))
+        Dim EditorPreference As Long = CLng(WinRegistry.GetValue(Microsoft.Win32.Registry.CurrentUser, KeyString, "EditorPreference"))
         Dim strTemp As String
 
         ' The first hex digit of EditorPreference selects the format. For example, 131072 is hex

@@ -26,8 +26,9 @@ Public Class TechSupportTests
     <InlineData(&H20000, "E-mail format: HTML")>
     <InlineData(&H30000, "E-mail format: RTF")>
     <InlineData(&H20001, "E-mail format: using Microsoft Word as e-mail editor <unsupported>")>
-    Sub EmailFormatFollowsEditorPreference(pref As Integer, line As String)
-        WinRegistry.SetValue(Registry.CurrentUser, Office & "\Outlook\Options\Mail", "EditorPreference", pref)
+    <InlineData(Nothing, "E-mail format: unknown")>
+    Sub EmailFormatFollowsEditorPreference(pref As Object, line As String)
+        If pref IsNot Nothing Then WinRegistry.SetValue(Registry.CurrentUser, Office & "\Outlook\Options\Mail", "EditorPreference", pref)
         WinRegistry.SetValue(Registry.CurrentUser, Office & "\Outlook\Options\Mail", "Send Pictures With Document", 1)
         Assert.Equal(line & "\nSend Pictures from Internet: 1\nMessage RTF Format: \n", SystemInfo.GetEmailFormat("77.0.6423.1000"))
     End Sub
