@@ -196,7 +196,7 @@ Public Class Reports
 
             ' The greedy .* runs to the last "<" on the line. "<title>BeltaVik x</title>" yields
             ' "BeltaVik x" once the "<" is cut.
-            m = Regex.Match(reportName, "BeltaVik\s.*<")
+            m = Regex.Match(If(reportName, ""), "BeltaVik\s.*<")
             If m.Success Then
                 reportName = m.Value.Substring(0, m.Value.Length - 1)
             End If

@@ -42,8 +42,9 @@ Public Class ReportsTests
     Public Sub ReportNameComesFromCampaignInfoThenFromTheReportTitle()
         Folder(today & "_a", "beltavik.log", "", "campaign.info", "From info", "report.html", "<title>BeltaVik Not this</title>")
         Folder(today & "_b", "beltavik.log", "", "report.html", "<title>BeltaVik From title</title>" & vbCrLf & "<html>")
+        Dim c = Folder(today & "_c", "beltavik.log", "", "report.html", "")
         Dim names = Group(New Reports(root), "Today").Nodes.Cast(Of TreeNode).Select(Function(n) n.Text.Split("["c)(0).Trim())
-        Assert.Equal({"BeltaVik From title", "From info"}, names)
+        Assert.Equal({Directory.GetCreationTime(c).ToLongDateString, "BeltaVik From title", "From info"}, names)
     End Sub
 
     <Fact>
