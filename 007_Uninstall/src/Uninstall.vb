@@ -23,7 +23,7 @@ Public Class Uninstall
                     MessageBoxButtons.OK, _
                     MessageBoxIcon.Error _
                 )
-                Return
+                Environment.Exit(1)
             End If
 
             progName = args(1)
@@ -82,9 +82,9 @@ Public Class Uninstall
                               ByVal e As System.ComponentModel.DoWorkEventArgs) _
                               Handles Worker.DoWork
         Dim productGuid As Guid
-        ' If the code is not a GUID, MsiExec is never started, but RunWorkerCompleted still fires.
+        ' If the code is not a GUID, MsiExec is never started and the run fails with that error.
         If Not Guid.TryParse(msiProductCode, productGuid) Then
-            Exit Sub
+            Throw New ArgumentException("""" & msiProductCode & """ is not a valid msi product code.")
         End If
         ' The file name goes apart from the arguments, so it needs no quotes. Format "B" gives the
         ' braced GUID form, and /qn /x removes the product with no Windows Installer UI.
@@ -99,15 +99,31 @@ Public Class Uninstall
                 Exit Do
             End If
             If Worker.CancellationPending Then
+                e.Cancel = True
                 Exit Do
             End If
         Loop
+        ' A cancelled run leaves MsiExec running, with no exit code yet. Once it has ended, 0 is success
+        ' (1641 and 3010 too, with a restart to finish); any other code fails the run.
+        Dim exitCode As Integer = If(e.Cancel, 0, MsiExecProcess.ExitCode)
+        MsiExecProcess.Dispose()
+        If Array.IndexOf(New Integer() {0, 1641, 3010}, exitCode) < 0 Then
+            Throw New InvalidOperationException("MsiExec.exe ended with error code " & exitCode & ".")
+        End If
     End Sub
 
     Private Sub Worker_RunWorkerCompleted(ByVal sender As System.Object, _
                                           ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) _
                                           Handles Worker.RunWorkerCompleted
-        ' This runs after a finished, cancelled or skipped uninstall alike.
+        ' This runs after a finished, cancelled or failed uninstall alike: only a finished one reaches the
+        ' done page; a failed one shows its error, and both go back to the first page.
+        If e.Error IsNot Nothing Then
+            MessageBox.Show(e.Error.Message, "Uninstall", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End If
+        If e.Error IsNot Nothing OrElse e.Cancelled Then
+            Me.TabWizard.SelectedTab = Me.TabPage1
+            Return
+        End If
         Me.TabWizard.SelectedTab = Me.TabPage3
     End Sub
 
