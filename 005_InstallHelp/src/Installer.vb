@@ -35,7 +35,7 @@ Public Class Installer
 
             Case "/disconnect"
                 Try
-                    app.UnregisterDll(Environment.GetCommandLineArgs()(2))
+                    If Not app.UnregisterDll(Environment.GetCommandLineArgs()(2)) Then Throw New ApplicationException("Unregister " + Environment.GetCommandLineArgs()(2) + " failed")
                     MsgBox("Disconnect from Outlook succeeded.", MsgBoxStyle.Information, appName)
                 Catch ex As Exception
                     MsgBox("Could not disconnect from Outlook at this time.", MsgBoxStyle.Critical, appName)
@@ -231,9 +231,9 @@ Public Class Installer
     Public Sub ConnectAddIn(ByVal guid As String, ByVal dll As String, Optional ByVal showSuccessMsg As Boolean = True)
         Dim dllname As String = Path.GetFileName(dll)
         Try
-            ' regasm receives only the file name, so the DLL must be reachable from the working
-            ' directory; the File.Exists check uses the full path given on the command line.
-            If File.Exists(dll) Then RegisterDll(dllname)
+            ' regasm receives the path given on the command line; a missing DLL or a failed
+            ' registration fails the connect.
+            If Not File.Exists(dll) OrElse Not RegisterDll(dll) Then Throw New ApplicationException("Register " + dll + " failed")
             fout.WriteLine("Connecting {0}", dll)
             fout.WriteLine("{0}: Register {1} success", Now, dllname)
 
@@ -259,17 +259,20 @@ Public Class Installer
     End Sub
 
 
-    Public Sub RegisterDll(ByVal dllname As String)
-        Run("RegisterDll", "regasm.exe", " /silent " + dllname)
-    End Sub
+    Public Function RegisterDll(ByVal dllname As String) As Boolean
+        Return Run("RegisterDll", "regasm.exe", " /silent " + dllname)
+    End Function
 
 
-    Public Sub UnregisterDll(ByVal dllname As String)
-        Run("UnregisterDll", "regasm.exe", " /unregister /silent " + dllname)
-    End Sub
+    Public Function UnregisterDll(ByVal dllname As String) As Boolean
+        Return Run("UnregisterDll", "regasm.exe", " /unregister /silent " + dllname)
+    End Function
 
 
-    Public Sub Run(ByVal callerProc As String, ByVal exe As String, ByVal arguments As String)
+    ''' <summary>
+    ''' True when the program started and exited with code 0 within the wait.
+    ''' </summary>
+    Public Function Run(ByVal callerProc As String, ByVal exe As String, ByVal arguments As String) As Boolean
         Dim prc As New Process
         Try
             fout.WriteLine()
@@ -284,13 +287,15 @@ Public Class Installer
             prc.Start()
             If prc.WaitForExit(60000) Then
                 Log(prc.StandardOutput.ReadToEnd())
+                Return prc.ExitCode = 0
             Else
                 Log(String.Format("{0} timed out", callerProc))
             End If
         Catch ex As Exception
             Log(ex.ToString)
         End Try
-    End Sub
+        Return False
+    End Function
 
 
     Public Sub SetMscoree(ByVal guid As String)

@@ -49,9 +49,9 @@ Public Class InstallerTests
     End Sub
 
     <Fact> Sub RegisterAndUnregisterCallRegasm()
-        app.RegisterDll(dll)
-        app.UnregisterDll(dll)
-        app.RegisterDll("missing.dll")
+        Assert.True(app.RegisterDll(dll))
+        Assert.True(app.UnregisterDll(dll))
+        Assert.False(app.RegisterDll("missing.dll"))
         Dim log = LogText()
         Assert.Contains("RegisterDll - regasm.exe  /silent " & dll, log)
         Assert.Contains("Types registered successfully", log)
@@ -72,9 +72,31 @@ Public Class InstallerTests
             Assert.Equal(3, Registry.CurrentUser.OpenSubKey(AddIn).GetValue("LoadBehavior"))
             Assert.Equal(hadMachineKey, Registry.LocalMachine.OpenSubKey(AddIn) IsNot Nothing)
             Dim log = LogText()
-            Assert.Contains("RegisterDll - regasm.exe  /silent InstallHelp.Tests.dll", log)
+            Assert.Contains("RegisterDll - regasm.exe  /silent " & dll, log)
+            Assert.Equal("reg InstallerTests" & vbLf, File.ReadAllText("com.txt")) ' the DLL outside the current folder is registered
             Assert.Contains("HKLM Outlook Loadbehavior success", log)
             Assert.Contains("HKCU Outlook Loadbehavior success", log)
+        Finally
+            If Not hadUserKey Then Registry.CurrentUser.DeleteSubKeyTree(AddIn, False)
+        End Try
+    End Sub
+
+    ' A DLL that is missing, or that regasm fails on, fails the connect: no success is logged and LoadBehavior stays.
+    <Theory>
+    <InlineData("Missing.dll", Nothing)>
+    <InlineData("Broken.dll", "not an assembly")>
+    Sub ConnectFailsWhenTheDllIsNotRegistered(name As String, content As String)
+        If content IsNot Nothing Then File.WriteAllText(name, content)
+        Dim hadUserKey = Registry.CurrentUser.OpenSubKey(AddIn) IsNot Nothing
+        Using k = Registry.CurrentUser.CreateSubKey(AddIn)
+            k.SetValue("LoadBehavior", 2)
+        End Using
+        Try
+            app.ConnectAddIn("{00000000-0000-0000-0000-000000000001}", Path.Combine(tmp, name), False)
+            Assert.Equal(2, Registry.CurrentUser.OpenSubKey(AddIn).GetValue("LoadBehavior"))
+            Dim log = LogText()
+            Assert.DoesNotContain("success", log)
+            Assert.Contains("Register " & Path.Combine(tmp, name) & " failed", log)
         Finally
             If Not hadUserKey Then Registry.CurrentUser.DeleteSubKeyTree(AddIn, False)
         End Try
