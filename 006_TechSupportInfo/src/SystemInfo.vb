@@ -21,7 +21,7 @@ Public Class WinRegistry
             If Not IsNothing(regKey) Then alReturnVals = regKey.GetValue(valueName)
 
         Catch error_Renamed As Exception
-            If Not IsNothing(err) Then err = error_Renamed
+            err = error_Renamed
         Finally
             ' Closing in Finally releases the handle even when reading throws.
             If Not IsNothing(regKey) Then regKey.Close()
@@ -41,7 +41,7 @@ Public Class WinRegistry
             regKey.SetValue(ValueName, ValueSetting)
 
         Catch error_Renamed As Exception
-            If Not IsNothing(err) Then err = error_Renamed
+            err = error_Renamed
 
         Finally
 
@@ -58,7 +58,7 @@ Public Class WinRegistry
             ' the value does not exist.
             If Not IsNothing(regKey) Then regKey.DeleteValue(valueName)
         Catch error_Renamed As Exception
-            If Not IsNothing(err) Then err = error_Renamed
+            err = error_Renamed
             returnValue = False
         Finally
             If Not IsNothing(regKey) Then
