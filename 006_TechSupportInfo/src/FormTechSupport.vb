@@ -244,13 +244,13 @@ Public Class FormTechSupport
         'Application listings
         SetProgress(65)
         TextWriter.WriteLine("<BR><BR><B>Installed Applications</B><HR>")
-        SystemInfo.GetSoftwareListing(TextWriter)
+        If Not worker.CancellationPending Then SystemInfo.GetSoftwareListing(TextWriter)
 
 
         'Running Processes listings
         SetProgress(85)
         TextWriter.WriteLine("<BR><BR><B>Running Applications</B><HR>")
-        SystemInfo.GetRunningProcesses(TextWriter)
+        If Not worker.CancellationPending Then SystemInfo.GetRunningProcesses(TextWriter)
 
         'write logfile
         TextWriter.Close()
@@ -301,7 +301,7 @@ Public Class FormTechSupport
         'Add Profile & Install & Version Directories
         Dim folderPath = sessionFolderPath & "/../.."
         If Directory.Exists(folderPath) Then
-            Zip.AddDirectory(IO.Path.GetDirectoryName(folderPath), folderPath)
+            Zip.AddDirectory(IO.Path.GetDirectoryName(folderPath))
         End If
 
         progress.SetPercentage(70)
@@ -309,7 +309,7 @@ Public Class FormTechSupport
         'Get the install.log if Exist
         Dim zipfileName As String = String.Format("{0}/install.log", installPath)
         If IO.File.Exists(zipfileName) Then
-            Zip.AddFile(zipfileName)
+            Zip.AddFile(zipfileName, "")
         End If
 
         progress.SetPercentage(80)
@@ -320,6 +320,7 @@ Public Class FormTechSupport
         'Save zip file
         zipfileName = String.Format("{0}/../../beltavik.zip", sessionFolderPath)
         Zip.Save(zipfileName)
+        Zip.Dispose()
 
         progress.SetPercentage(90)
 
@@ -399,7 +400,7 @@ Public Class FormTechSupport
 #End Region
 
 #Region "Close & Cancel Routine"
-    Private Sub CmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdCancel.Click
 
         'Cancel the thread worker
         CmdCancel.Enabled = False
