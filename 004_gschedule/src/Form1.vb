@@ -143,10 +143,11 @@ Public Class Form1
                             ' normalised to the same separator.
                             session_path = session_path.Replace("\", "/")
                             ' The session value is the password that decrypts beltavik.job into
-                            ' beltavik.cfg. The cfg must exist before beltavik.exe is started with -s.
-                            CreateConfigFile(schedule_path, session_path, dr("session"))
+                            ' beltavik.cfg. The cfg must exist before beltavik.exe is started with -s;
+                            ' a row whose cfg could not be made stays Waiting for a later tick.
+                            Dim cfgMade As Boolean = CreateConfigFile(schedule_path, session_path, dr("session"))
 
-                            If System.IO.File.Exists(schedule_path & "/beltavik.eml") Then
+                            If cfgMade AndAlso System.IO.File.Exists(schedule_path & "/beltavik.eml") Then
 
                                 System.IO.File.Copy(schedule_path & "/beltavik.eml", session_path & "/beltavik.eml", True)
                                 If System.IO.File.Exists(session_path & "/beltavik.eml") Then
@@ -166,12 +167,12 @@ Public Class Form1
 
                                     ' Each argument is quoted for paths with spaces; the exe path
                                     ' goes apart from them, unquoted and joined with "/" as well.
-                                    ' Backslashes in the arguments become forward slashes.
+                                    ' session_path already has forward slashes; the session goes as stored.
                                     Dim gomailcmd As String = " -s """ & session_path & "/beltavik.cfg" & """" _
                                         & " -p """ & "100" & """" _
                                         & " -i """ & dr("session") & Chr(34)
 
-                                    Process.Start(ExecutingPath() & "/beltavik.exe", gomailcmd.Replace("\", "/"))
+                                    Process.Start(ExecutingPath() & "/beltavik.exe", gomailcmd)
 
                                     CreateSentMailItem(schedule_path & "/beltavik.msg")
                                 End If
@@ -260,9 +261,9 @@ Public Class Form1
         End If
     End Sub
 
-    Private Sub CreateConfigFile(ByVal origDir As String, ByVal destDir As String, ByVal code As String)
-        ' Every error here is ignored. A missing beltavik.job or a wrong password leaves beltavik.cfg
-        ' empty or absent instead of stopping the tick.
+    Private Function CreateConfigFile(ByVal origDir As String, ByVal destDir As String, ByVal code As String) As Boolean
+        ' An error here does not stop the tick. A missing beltavik.job or a wrong password leaves
+        ' beltavik.cfg empty or absent; the error is logged and False returned.
         On Error Resume Next
         If Not System.IO.Directory.Exists(destDir) Then System.IO.Directory.CreateDirectory(destDir)
 
@@ -277,6 +278,9 @@ Public Class Form1
 
         sr.Close()
         sw.Close()
-    End Sub
+        If Err.Number = 0 Then Return True
+        Log("beltavik.cfg not made from " & origDir & "/beltavik.job: " & Err.Description)
+        Return False
+    End Function
 #End Region
 End Class

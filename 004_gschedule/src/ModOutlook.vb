@@ -160,7 +160,7 @@ Module ModOutlook
         beltaVikItem.Item = mi
         beltaVikItem.Fields(&H10800003) = Nothing
         ' 3. Reset unread property and save
-        mi.UnRead = True
+        mi.UnRead = False
         mi.Save()
         ' now it is in Sent State and ready to be moved to sentitems 
         Dim newEntryId As String = mi.EntryID

@@ -345,9 +345,9 @@ Public Class ScheduleView
         If e.ColumnIndex = DataGridViewSchedule.Columns("Schedule Date").Index Then
             Dim col As DataGridViewColumn = DataGridViewSchedule.Columns("Date")
             If col.HeaderCell.SortGlyphDirection = Windows.Forms.SortOrder.Ascending Then
-                DataGridViewSchedule.Sort(col, System.ComponentModel.ListSortDirection.Ascending)
-            Else
                 DataGridViewSchedule.Sort(col, System.ComponentModel.ListSortDirection.Descending)
+            Else
+                DataGridViewSchedule.Sort(col, System.ComponentModel.ListSortDirection.Ascending)
             End If
         End If
     End Sub
@@ -361,6 +361,8 @@ Public Class ScheduleView
         DataGridViewSchedule.Columns("Date").Visible = False
         DataGridViewSchedule.Columns("Run Status").Visible = False
         DataGridViewSchedule.Columns("Schedule Path").Visible = False
+        ' Its header click sorts by Date (below); an automatic text sort first would reset Date's glyph.
+        DataGridViewSchedule.Columns("Schedule Date").SortMode = DataGridViewColumnSortMode.Programmatic
     End Sub
 
     Private Sub DataGridViewSchedule_KeyDown(sender As Object, e As KeyEventArgs) Handles DataGridViewSchedule.KeyDown

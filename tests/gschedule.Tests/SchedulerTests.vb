@@ -126,6 +126,51 @@ Public Class SchedulerTests
         Assert.Equal({first, second}, {Row(a, "status"), Row(b, "status")})
     End Sub
 
+    ' A schedule whose session file cannot be made (no beltavik.job, or a session that does not open
+    ' it) stays Waiting, and the engine is not started on it.
+    <Theory>
+    <InlineData("missing job")>
+    <InlineData("wrong session")>
+    Sub DueRowWithoutItsSessionFileIsNotRun(fault As String)
+        Trial(0, 0, 0)
+        Dim id = AddSchedule(Date.Now.AddMinutes(-1), "Broken")
+        If fault = "missing job" Then File.Delete(Row(id, "schedule_path") & "/beltavik.job") Else Sql("UPDATE schedule SET session='other' WHERE id=@p0", id)
+        Tick()
+        Assert.Equal({"0", "Waiting", "False"}, {Row(id, "run_status"), Row(id, "status"), File.Exists(Row(id, "session_path") & "/campaign.info").ToString})
+    End Sub
+
+    ' The copy filed in Sent Items from the saved message is a read, sent mail.
+    <Fact> Sub SentCopyOfSavedMessageIsRead()
+        Dim subject = "Sent " & Guid.NewGuid.ToString("N")
+        Dim id = AddSchedule(Date.Now.AddHours(1), subject)
+        ModOutlook.CreateSentMailItem(Row(id, "schedule_path") & "/beltavik.msg")
+        Dim sent As Outlook.MailItem = New Outlook.Application().Session.GetDefaultFolder(Outlook.OlDefaultFolders.olFolderSentMail).Items(subject)
+        Assert.Equal({True, False}, {sent.Sent, sent.UnRead})
+    End Sub
+
+    ' Clicking Schedule Date sorts by the date itself (2 Jan before 1 Feb), and each further click
+    ' reverses the order.
+    <Fact> Sub ScheduleDateHeaderFlipsDateOrder()
+        AddSchedule(New Date(2031, 2, 1), "Feb") : AddSchedule(New Date(2031, 1, 2), "Jan")
+        Dim grid = view.DataGridViewSchedule, order = New List(Of String)
+        Dim col = grid.Columns("Schedule Date").Index
+        For i = 1 To 3
+            GetType(DataGridView).GetMethod("OnColumnHeaderMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New DataGridViewCellMouseEventArgs(col, -1, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))})
+            order.Add(CStr(grid.Rows(0).Cells("Campaign Name").Value))
+        Next
+        Assert.Equal({"Jan", "Feb", "Jan"}, order)
+    End Sub
+
+    ' An instance closed after its work opens again for the next statement.
+    <Fact> Sub SqliteWorksAgainAfterClose()
+        Dim id = AddSchedule(Date.Now.AddHours(1), "Reopen"), db As New Sqlite(Path.Combine(Form1.appLog.userPath, "beltavik.db"))
+        db.Update("schedule", "status", "First", id)
+        db.Close()
+        db.Update("schedule", "status", "Second", id)
+        db.Close()
+        Assert.Equal("Second", Row(id, "status"))
+    End Sub
+
     <Fact> Sub DeleteRemovesFolderAndRow()
         Dim id = AddSchedule(Date.Now.AddHours(1), "To delete"), dir = Row(id, "schedule_path")
         Dim grid = view.DataGridViewSchedule
