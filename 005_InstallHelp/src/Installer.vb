@@ -260,12 +260,12 @@ Public Class Installer
 
 
     Public Function RegisterDll(ByVal dllname As String) As Boolean
-        Return Run("RegisterDll", "regasm.exe", " /silent " + dllname)
+        Return Run("RegisterDll", Path.Combine(GetDotNetInstallPath(), "regasm.exe"), " /silent " + dllname)
     End Function
 
 
     Public Function UnregisterDll(ByVal dllname As String) As Boolean
-        Return Run("UnregisterDll", "regasm.exe", " /unregister /silent " + dllname)
+        Return Run("UnregisterDll", Path.Combine(GetDotNetInstallPath(), "regasm.exe"), " /unregister /silent " + dllname)
     End Function
 
 

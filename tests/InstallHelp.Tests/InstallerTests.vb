@@ -61,6 +61,26 @@ Public Class InstallerTests
         Assert.Equal("reg InstallerTests" & vbLf & "unreg InstallerTests" & vbLf, File.ReadAllText("com.txt"))
     End Sub
 
+    ' regasm is taken from the .NET Framework's folder that the registry names (it is not on the search path there).
+    <Fact> Sub RegasmComesFromTheFrameworkFolder()
+        Const NetKey = "Software\Microsoft\.NETFramework"
+        Dim oldRoot = Registry.LocalMachine.OpenSubKey(NetKey)?.GetValue("InstallRoot")
+        Dim v = Environment.Version
+        Dim regasm = Path.Combine(Directory.CreateDirectory(Path.Combine(tmp, "fw", String.Format("v{0}.{1}.{2}", v.Major, v.Minor, v.Build))).FullName, "regasm.exe")
+        File.WriteAllText(regasm, "#!/bin/sh" & vbLf & "echo framework regasm ""$@""" & vbLf)
+        Shell("chmod +x " & regasm, AppWinStyle.Hide, True)
+        Registry.LocalMachine.CreateSubKey(NetKey).SetValue("InstallRoot", Path.Combine(tmp, "fw") & "/")
+        Try
+            Assert.True(app.RegisterDll(dll))
+            Assert.True(app.UnregisterDll(dll))
+        Finally
+            If oldRoot Is Nothing Then Registry.LocalMachine.DeleteSubKeyTree(NetKey, False) Else Registry.LocalMachine.CreateSubKey(NetKey).SetValue("InstallRoot", oldRoot)
+        End Try
+        Dim log = LogText()
+        Assert.Contains("framework regasm /silent " & dll, log)
+        Assert.Contains("framework regasm /unregister /silent " & dll, log)
+    End Sub
+
     <Fact> Sub ConnectSetsLoadBehaviorOnlyWhereTheAddInKeyExists()
         Dim hadUserKey = Registry.CurrentUser.OpenSubKey(AddIn) IsNot Nothing
         Dim hadMachineKey = Registry.LocalMachine.OpenSubKey(AddIn) IsNot Nothing
