@@ -13,6 +13,9 @@ Public Class ScheduleView
     Private dbFile As String
     Private dataAdapter As System.Data.SQLite.SQLiteDataAdapter
     Private dt As DataTable
+    ' The Status cell fonts, made once rather than on every value request.
+    Private ReadOnly boldStatusFont As New Font("Verdana", 8, FontStyle.Bold)
+    Private ReadOnly regularStatusFont As New Font("Verdana", 8, FontStyle.Regular)
 
     Public Sub New(ByVal dbFile As String)
         InitializeComponent()
@@ -148,7 +151,7 @@ Public Class ScheduleView
             If ret = Windows.Forms.DialogResult.Yes Then
                 ButtonDelete.Enabled = False
                 DeleteSchedule()
-                ButtonDelete.Enabled = True
+                ButtonDelete.Enabled = DataGridViewSchedule.Rows.Count > 0
                 ButtonSave_Click(Me, Nothing)
             End If
         End If
@@ -238,6 +241,8 @@ Public Class ScheduleView
             HtmlView.DocumentText = "<HTML><BODY><B><FONT FACE='VERDANA,ARIAL,TAHOMA' SIZE=3 COLOR=#737373>Email preview is unavailable</FONT></B></BODY></HTML>"
         Catch ex As Exception
             Form1.appLog.log(ex.ToString)
+            LabelAttach.Text = String.Format("    : 0")
+            HtmlView.DocumentText = "<HTML><BODY><B><FONT FACE='VERDANA,ARIAL,TAHOMA' SIZE=3 COLOR=#737373>Email preview is unavailable</FONT></B></BODY></HTML>"
         Finally
             oAppObj = Nothing
         End Try
@@ -323,15 +328,15 @@ Public Class ScheduleView
         Select Case cell.Cells("Run Status").Value
             Case ScheduleStatus.Errorred
                 e.Value = My.Resources.mail_stopped.ToBitmap()
-                cell.Cells("Status").Style.Font = New Font("Verdana", 8, FontStyle.Bold)
+                cell.Cells("Status").Style.Font = boldStatusFont
                 cell.Cells("Status").Style.ForeColor = Color.Red
             Case ScheduleStatus.Done
                 e.Value = My.Resources.mail_sent.ToBitmap()
-                cell.Cells("Status").Style.Font = New Font("Verdana", 8, FontStyle.Bold)
+                cell.Cells("Status").Style.Font = boldStatusFont
                 cell.Cells("Status").Style.ForeColor = Color.Green
             Case Else
                 e.Value = My.Resources.mail_closed.ToBitmap()
-                cell.Cells("Status").Style.Font = New Font("Verdana", 8, FontStyle.Regular)
+                cell.Cells("Status").Style.Font = regularStatusFont
                 cell.Cells("Status").Style.ForeColor = Color.Black
         End Select
     End Sub
@@ -371,7 +376,7 @@ Public Class ScheduleView
             If ret = Windows.Forms.DialogResult.Yes Then
                 ButtonDelete.Enabled = False
                 DeleteSchedule()
-                ButtonDelete.Enabled = True
+                ButtonDelete.Enabled = DataGridViewSchedule.Rows.Count > 0
                 ButtonSave_Click(Me, Nothing)
             Else
                 e.Handled = True
@@ -391,14 +396,17 @@ Public Class ScheduleView
     End Sub
 
     Private Sub DataGridViewSchedule_RowPostPaint(sender As Object, e As DataGridViewRowPostPaintEventArgs) Handles DataGridViewSchedule.RowPostPaint
-        Dim b As New SolidBrush(DataGridViewSchedule.RowHeadersDefaultCellStyle.ForeColor)
-        ' Draws 1-based row numbers in the row header, 4 px in from the left and 7 px down from
-        ' the top.
-        e.Graphics.DrawString((e.RowIndex + 1).ToString(System.Globalization.CultureInfo.CurrentUICulture), DataGridViewSchedule.DefaultCellStyle.Font, b, e.RowBounds.Location.X + 4, e.RowBounds.Location.Y + 7)
+        Using b As New SolidBrush(DataGridViewSchedule.RowHeadersDefaultCellStyle.ForeColor)
+            ' Draws 1-based row numbers in the row header, 4 px in from the left and 7 px down from
+            ' the top.
+            e.Graphics.DrawString((e.RowIndex + 1).ToString(System.Globalization.CultureInfo.CurrentUICulture), DataGridViewSchedule.DefaultCellStyle.Font, b, e.RowBounds.Location.X + 4, e.RowBounds.Location.Y + 7)
+        End Using
     End Sub
 
     Private Sub ScheduleView_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
         If Not IsNothing(dataAdapter) Then dataAdapter.Dispose()
+        boldStatusFont.Dispose()
+        regularStatusFont.Dispose()
     End Sub
 
     Friend Sub RefreshDB()
