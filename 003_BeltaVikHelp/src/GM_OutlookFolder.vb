@@ -14,7 +14,7 @@ Public Class GM_OutlookFolder
 
     Public Sub Dispose()
         GM_OutlookUtil.Nil(rTable)
-        rUtil.Cleanup()
+        If Not IsNothing(rUtil) Then rUtil.Cleanup()
         GM_OutlookUtil.Nil(rUtil)
     End Sub
 
@@ -106,6 +106,9 @@ Public Class GM_OutlookFolder
         If IsNothing(rTable) Then
             rTable = GM_OutlookUtil.CreateRedemptionInst("gm.GMMAPITable")
         End If
+        If IsNothing(rUtil) Then
+            rUtil = GM_OutlookUtil.CreateRedemptionInst("gm.GMMAPIUtils")
+        End If
         rTable.Item = folder.Items
         Dim filter As Redemption.TableFilter = rTable.Filter
         filter.Clear()
@@ -144,6 +147,7 @@ Public Class GM_OutlookFolder
         If IsNothing(val) Then
             Dispose()
         Else
+            On Error GoTo 0
             ret = rUtil.HrArrayToString(val(0))
             GM_OutlookUtil.Nil(val)
         End If

@@ -169,7 +169,7 @@ Public Class GM_OutlookUtil
             Case Outlook.OlItemType.olDistributionListItem
                 ret = "IPM.DistList"
             Case Outlook.OlItemType.olJournalItem
-                ret = "IPM.Contact"
+                ret = "IPM.Activity"
             Case Outlook.OlItemType.olMailItem
                 ret = "IPM.Note"
             Case Outlook.OlItemType.olNoteItem
@@ -196,7 +196,7 @@ Public Class GM_OutlookUtil
                 GetMessageType = Outlook.OlItemType.olContactItem
             Case "IPM.DistList"
                 GetMessageType = Outlook.OlItemType.olDistributionListItem
-            Case "IPM.Contact"
+            Case "IPM.Activity"
                 GetMessageType = Outlook.OlItemType.olJournalItem
             Case "IPM.Note"
                 GetMessageType = Outlook.OlItemType.olMailItem

@@ -68,6 +68,21 @@ Public Class BeltaVikHelpTests
         Assert.Throws(Of InvalidCastException)(Function() GM_OutlookUtil.GetOutlookVersionNum("x.0"))
     End Sub
 
+    <Theory>
+    <InlineData(Outlook.OlItemType.olMailItem)>
+    <InlineData(Outlook.OlItemType.olAppointmentItem)>
+    <InlineData(Outlook.OlItemType.olContactItem)>
+    <InlineData(Outlook.OlItemType.olTaskItem)>
+    <InlineData(Outlook.OlItemType.olJournalItem)>
+    <InlineData(Outlook.OlItemType.olNoteItem)>
+    <InlineData(Outlook.OlItemType.olPostItem)>
+    <InlineData(Outlook.OlItemType.olDistributionListItem)>
+    Public Sub MessageClassIsThatOfANewItemOfTheTypeAndMapsBack(type As Outlook.OlItemType)
+        Dim cls As String = app.CreateItem(type).MessageClass
+        Assert.Equal(cls, GM_OutlookUtil.GetMessageClass(type))
+        Assert.Equal(type, GM_OutlookUtil.GetMessageType(cls))
+    End Sub
+
     <Fact>
     Public Sub FolderPathSizeAndMailCursor()
         Dim inbox As Outlook.MAPIFolder = app.Session.GetDefaultFolder(Outlook.OlDefaultFolders.olFolderInbox)
@@ -81,6 +96,11 @@ Public Class BeltaVikHelpTests
 
         ' only IPM.Note items, then Nothing
         Dim cursor As New GM_OutlookFolder()
+        Assert.Equal(2, cursor.SearchMailItems(folder))
+        Assert.Equal(mails.Select(Function(m) CStr(m.EntryID)).OrderBy(Function(s) s), {cursor.GetNextMail(), cursor.GetNextMail()}.OrderBy(Function(s) s))
+        Assert.Null(cursor.GetNextMail())
+        ' the caller's cleanup after the end, then a new search on the same cursor
+        cursor.Dispose()
         Assert.Equal(2, cursor.SearchMailItems(folder))
         Assert.Equal(mails.Select(Function(m) CStr(m.EntryID)).OrderBy(Function(s) s), {cursor.GetNextMail(), cursor.GetNextMail()}.OrderBy(Function(s) s))
         Assert.Null(cursor.GetNextMail())
