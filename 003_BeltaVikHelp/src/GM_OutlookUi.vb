@@ -23,9 +23,8 @@ Public Class GM_OutlookUi
     ''' Nothing and FromStream throws.
     ''' </summary>
     Public Shared Function AddPicture(ThisAssembly As Assembly, picName As String) As stdole.IPictureDisp
-        Dim host As Ax = New Ax()
-        Dim stream As System.IO.Stream = ThisAssembly.GetManifestResourceStream(picName)
-
-        Return Ax.IPictureDisp(System.Drawing.Image.FromStream(stream))
+        Using stream As System.IO.Stream = ThisAssembly.GetManifestResourceStream(picName), image As System.Drawing.Image = System.Drawing.Image.FromStream(stream)
+            Return Ax.IPictureDisp(image)
+        End Using
     End Function
 End Class

@@ -9,7 +9,7 @@ Friend Class Sqlite
     End Sub
 
     Friend Sub Open()
-        ' The connection is opened lazily once and reused by every later ExecuteSql call.
+        ' The connection is opened lazily once and reused by every later ExecuteSql call until Close.
         If IsNothing(m_connection) Then
             m_connection = New SQLiteConnection()
             ' The path is read through DatabaseFile, so a change to that property before the first
@@ -21,14 +21,14 @@ Friend Class Sqlite
 
     Public Sub ExecuteSql(ByVal sql As String, ParamArray values() As Object)
         Open()
-        Dim cmd As SQLiteCommand = m_connection.CreateCommand
-        cmd.CommandText = sql
-        ' One value a "?" in the SQL, in order.
-        For Each v As Object In values
-            cmd.Parameters.AddWithValue(Nothing, v)
-        Next
-        cmd.ExecuteNonQuery()
-        cmd.Dispose()
+        Using cmd As SQLiteCommand = m_connection.CreateCommand
+            cmd.CommandText = sql
+            ' One value a "?" in the SQL, in order.
+            For Each v As Object In values
+                cmd.Parameters.AddWithValue(Nothing, v)
+            Next
+            cmd.ExecuteNonQuery()
+        End Using
     End Sub
 
     ''' <summary>
@@ -42,6 +42,7 @@ Friend Class Sqlite
 
     Friend Sub Close()
         m_connection.Close()
+        m_connection = Nothing
     End Sub
 
     Friend Property DatabaseFile As String
