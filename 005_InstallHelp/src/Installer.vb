@@ -100,7 +100,7 @@ Public Class Installer
     Public Sub UnRegsvr32(ByVal filename As String)
         Try
             ' Without /s, regsvr32 shows its result dialog.
-            Run("UnRegsvr32", "regsvr32.exe", "/u " + filename)
+            Run("UnRegsvr32", "regsvr32.exe", "/u """ + filename + """")
         Catch ex As Exception
             Log(ex.ToString)
         End Try
@@ -109,7 +109,7 @@ Public Class Installer
 
     Public Sub Regsvr32(ByVal filename As String)
         Try
-            Run("Regsvr32", "regsvr32.exe", "/s  " + filename)
+            Run("Regsvr32", "regsvr32.exe", "/s  """ + filename + """")
         Catch ex As Exception
             Log(ex.ToString)
         End Try
@@ -260,12 +260,12 @@ Public Class Installer
 
 
     Public Function RegisterDll(ByVal dllname As String) As Boolean
-        Return Run("RegisterDll", Path.Combine(GetDotNetInstallPath(), "regasm.exe"), " /silent " + dllname)
+        Return Run("RegisterDll", Path.Combine(GetDotNetInstallPath(), "regasm.exe"), " /silent """ + dllname + """")
     End Function
 
 
     Public Function UnregisterDll(ByVal dllname As String) As Boolean
-        Return Run("UnregisterDll", Path.Combine(GetDotNetInstallPath(), "regasm.exe"), " /unregister /silent " + dllname)
+        Return Run("UnregisterDll", Path.Combine(GetDotNetInstallPath(), "regasm.exe"), " /unregister /silent """ + dllname + """")
     End Function
 
 

@@ -53,9 +53,9 @@ Public Class InstallerTests
         Assert.True(app.UnregisterDll(dll))
         Assert.False(app.RegisterDll("missing.dll"))
         Dim log = LogText()
-        Assert.Contains("RegisterDll - regasm.exe  /silent " & dll, log)
+        Assert.Contains("RegisterDll - regasm.exe  /silent """ & dll & """", log)
         Assert.Contains("Types registered successfully", log)
-        Assert.Contains("UnregisterDll - regasm.exe  /unregister /silent " & dll, log)
+        Assert.Contains("UnregisterDll - regasm.exe  /unregister /silent """ & dll & """", log)
         Assert.Contains("Types un-registered successfully", log)
         Assert.Contains("Unable to locate input assembly 'missing.dll'", log)
         Assert.Equal("reg InstallerTests" & vbLf & "unreg InstallerTests" & vbLf, File.ReadAllText("com.txt"))
@@ -81,6 +81,21 @@ Public Class InstallerTests
         Assert.Contains("framework regasm /unregister /silent " & dll, log)
     End Sub
 
+    ' A DLL path with spaces (as under "Program Files") reaches regasm and regsvr32 as one argument.
+    <Fact> Sub DllPathWithSpacesIsPassedWhole()
+        Dim folder = Directory.CreateDirectory(Path.Combine(tmp, "Program Files")).FullName
+        Dim spaced = Path.Combine(folder, Path.GetFileName(dll))
+        File.Copy(dll, spaced)
+        Assert.True(app.RegisterDll(spaced))
+        Assert.True(app.UnregisterDll(spaced))
+        Assert.Equal("reg InstallerTests" & vbLf & "unreg InstallerTests" & vbLf, File.ReadAllText("com.txt"))
+        app.Regsvr32(Path.Combine(folder, "x.ocx"))
+        app.UnRegsvr32(Path.Combine(folder, "x.ocx"))
+        Dim log = LogText()
+        Assert.Contains("regsvr32.exe /s  """ & Path.Combine(folder, "x.ocx") & """", log)
+        Assert.Contains("regsvr32.exe /u """ & Path.Combine(folder, "x.ocx") & """", log)
+    End Sub
+
     <Fact> Sub ConnectSetsLoadBehaviorOnlyWhereTheAddInKeyExists()
         Dim hadUserKey = Registry.CurrentUser.OpenSubKey(AddIn) IsNot Nothing
         Dim hadMachineKey = Registry.LocalMachine.OpenSubKey(AddIn) IsNot Nothing
@@ -92,7 +107,7 @@ Public Class InstallerTests
             Assert.Equal(3, Registry.CurrentUser.OpenSubKey(AddIn).GetValue("LoadBehavior"))
             Assert.Equal(hadMachineKey, Registry.LocalMachine.OpenSubKey(AddIn) IsNot Nothing)
             Dim log = LogText()
-            Assert.Contains("RegisterDll - regasm.exe  /silent " & dll, log)
+            Assert.Contains("RegisterDll - regasm.exe  /silent """ & dll & """", log)
             Assert.Equal("reg InstallerTests" & vbLf, File.ReadAllText("com.txt")) ' the DLL outside the current folder is registered
             Assert.Contains("HKLM Outlook Loadbehavior success", log)
             Assert.Contains("HKCU Outlook Loadbehavior success", log)
