@@ -1,6 +1,7 @@
 Imports System
 Imports System.IO
 Imports System.Runtime
+Imports System.Security.Cryptography
 Imports System.Xml.Serialization
 Imports System.Collections
 Imports System.Text
@@ -32,13 +33,34 @@ Public Class WELLANO_Config
 
     ''' <summary>
     ''' Written as one Email_Accounts element. The port stays a string and goes unchanged into the
-    ''' session HOST line.
+    ''' session HOST line. The password is held in clear here and written as Password.
     ''' </summary>
     Public Structure Account
         <XmlElement("SMTP")> Public m_smtp As String
         <XmlElement("Port")> Public m_port As String
         <XmlElement("Username")> Public m_username As String
-        <XmlElement("Password")> Public m_password As String
+        <XmlIgnore()> Public m_password As String
+
+        ''' <summary>
+        ''' m_password as config.xml keeps it: protected for the current Windows user (DPAPI), in
+        ''' Base64. A value that does not unprotect, a password saved in clear before, is read as it
+        ''' is and protected on the next save.
+        ''' </summary>
+        <XmlElement("Password")> Public Property Password As String
+            Get
+                If String.IsNullOrEmpty(m_password) Then Return m_password
+                Return Convert.ToBase64String(ProtectedData.Protect(Encoding.UTF8.GetBytes(m_password), Nothing, DataProtectionScope.CurrentUser))
+            End Get
+            Set(ByVal value As String)
+                m_password = value
+                If String.IsNullOrEmpty(value) Then Return
+                Try
+                    m_password = Encoding.UTF8.GetString(ProtectedData.Unprotect(Convert.FromBase64String(value), Nothing, DataProtectionScope.CurrentUser))
+                Catch ex As FormatException
+                Catch ex As CryptographicException
+                End Try
+            End Set
+        End Property
     End Structure
 
     <XmlElement("Mailing_List")> Public m_mailinglist As String
@@ -425,14 +447,14 @@ Public Class WELLANO_Config
         End If
 
         ' Create a new file to write to.
-        Dim writer As New System.IO.StreamWriter(fileName)
+        Using writer As New System.IO.StreamWriter(fileName)
 
         'Serialize this instance of the Config() class to the config stream.
         Dim x As XmlSerializer = New XmlSerializer(GetType(WELLANO_Config))
-        ' Public fields go out as the named elements. Shared, read-only and write-only members are
-        ' not written.
+        ' Public fields and read-write properties go out as the named elements. Shared, read-only
+        ' and write-only members are not written.
         x.Serialize(writer, Me)
-        writer.Close()
+        End Using
     End Sub
 
     ''' <summary>
@@ -460,6 +482,8 @@ Public Class WELLANO_Config
     Public Sub SerializeSession(ByVal fileName As String, _
                                 Optional ByVal msgFile As String = msgFileName)
 
+        ' A session file written before is hidden, which a new file may not replace.
+        If System.IO.File.Exists(fileName) Then System.IO.File.SetAttributes(fileName, System.IO.FileAttributes.Normal)
         Dim stream As New System.IO.StreamWriter(fileName)
         stream.WriteLine("DISTRIBUTION FILE={0}", Me.m_mailinglist.Replace("\", "/"))
         stream.WriteLine("BCC MODE=" & Me.m_bccMode.ToString)
@@ -486,22 +510,22 @@ Public Class WELLANO_Config
         fileName = path & "\" & fileName
 
         Dim i As Global.BeltaVik.WELLANO_Config
-        Dim configStream As New IO.StreamReader(fileName)
+        Using configStream As New IO.StreamReader(fileName)
         Dim x As New XmlSerializer(GetType(WELLANO_Config))
         i = New WELLANO_Config
         i = CType(x.Deserialize(configStream), Global.BeltaVik.WELLANO_Config)
-        configStream.Close()
+        End Using
 
         Return i
     End Function
 
     Public Shared Function Deserialize() As Global.BeltaVik.WELLANO_Config
         Dim i As Global.BeltaVik.WELLANO_Config
-        Dim configStream As New IO.StreamReader(runtime.userPath & "\config.xml")
+        Using configStream As New IO.StreamReader(runtime.userPath & "\config.xml")
         Dim x As New XmlSerializer(GetType(WELLANO_Config))
         i = New WELLANO_Config
         i = CType(x.Deserialize(configStream), Global.BeltaVik.WELLANO_Config)
-        configStream.Close()
+        End Using
 
         Return i
     End Function

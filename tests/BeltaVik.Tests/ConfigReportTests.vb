@@ -24,7 +24,7 @@ Public Class ConfigReportTests
         Dim shown As String = Nothing
         Using f As New FormConfig
             f.Show()
-            Dim entries = {"smtp", smtp, "port", "2525", "senderName", "Ann Lee", "senderEmail", "ann@example.com", "groupName", "Friends",
+            Dim entries = {"smtp", smtp, "port", "2525", "password", "Pa55word", "senderName", "Ann Lee", "senderEmail", "ann@example.com", "groupName", "Friends",
                            "keyword", "news", "phases", "Hello" & vbCrLf & vbCrLf & " Bye ", "connections", connections, "timeout", timeout}
             For i = 0 To entries.Length - 1 Step 2
                 Field(f, entries(i)).Text = entries(i + 1)
@@ -48,6 +48,13 @@ Public Class ConfigReportTests
         Assert.Equal({"Hello", "Bye"}, c.m_customPhase)
         Assert.True(c.BccMode)
         Assert.True(WELLANO_Config.Valid)
+        ' The password reads back, is not kept in clear in config.xml, and reaches the engine's session file.
+        Assert.Equal("Pa55word", c.m_emailAccounts.m_password)
+        Assert.DoesNotContain("Pa55word", File.ReadAllText(configFile))
+        Dim session = Path.GetTempFileName()
+        c.m_mailinglist = "list.txt"
+        c.SerializeSession(session)
+        Assert.Contains("HOST=127.0.0.1,2525,,Pa55word", File.ReadAllLines(session))
     End Sub
 
     <Theory>
