@@ -467,12 +467,12 @@ Public Class WELLANO_Config
         End If
 
         ' Create a new file to write to.
-        Dim writer As New System.IO.StreamWriter(runtime.userPath & "\config.xml")
+        Using writer As New System.IO.StreamWriter(runtime.userPath & "\config.xml")
 
         'Serialize this instance of the Config() class to the config stream.
         Dim x As XmlSerializer = New XmlSerializer(GetType(WELLANO_Config))
         x.Serialize(writer, Me)
-        writer.Close()
+        End Using
     End Sub
 
     ''' <summary>
@@ -484,7 +484,7 @@ Public Class WELLANO_Config
 
         ' A session file written before is hidden, which a new file may not replace.
         If System.IO.File.Exists(fileName) Then System.IO.File.SetAttributes(fileName, System.IO.FileAttributes.Normal)
-        Dim stream As New System.IO.StreamWriter(fileName)
+        Using stream As New System.IO.StreamWriter(fileName)
         stream.WriteLine("DISTRIBUTION FILE={0}", Me.m_mailinglist.Replace("\", "/"))
         stream.WriteLine("BCC MODE=" & Me.m_bccMode.ToString)
         stream.WriteLine("CONNECTION=" & Me.m_numConnect.ToString)
@@ -497,7 +497,7 @@ Public Class WELLANO_Config
         Dim host() As String = {Me.m_emailAccounts.m_smtp, Me.m_emailAccounts.m_port, Me.m_emailAccounts.m_username, Me.m_emailAccounts.m_password}
         ' Joined with commas in the order smtp, port, username, password, with no escaping.
         stream.WriteLine("HOST={0},{1},{2},{3}", host)
-        stream.Close()
+        End Using
         ' Set only after the writer is closed.
         System.IO.File.SetAttributes(fileName, System.IO.FileAttributes.Hidden)
     End Sub
