@@ -61,7 +61,7 @@ Public Class WELLANO_Mail
         windows_1258 = 1258             ' windows-1258
         iso_2022_jp_shift_jis = 932     ' shift-jis
         iso_2022_jp = 50220             ' iso-2022-jp
-        csISO2022JP = 50221             ' iso-2022-kr
+        csISO2022JP = 50221             ' iso-2022-jp
         iso_8859_1 = 28591              ' iso-8859-1
         iso_8859_2 = 28592              ' iso-8859-2
         iso_8859_3 = 28593              ' iso-8859-3
@@ -130,6 +130,8 @@ Public Class WELLANO_Mail
 
             'close the selected email just base on inspectorItem choosen
             m_oMail.Close(Outlook.OlInspectorClose.olDiscard)
+            ' Closing discards what was not saved, so MsgToEml converts the template saved above.
+            m_oMail = Nothing
 
             'release 
             Nil(safeMail)
@@ -189,11 +191,11 @@ Public Class WELLANO_Mail
 
         If m_oMail.ReadReceiptRequested Then
             ReturnReadReceiptTo = From
+            m_msg.MDNRequested = True
         End If
 
         If m_oMail.OriginatorDeliveryReportRequested Then
             ReturnDeliveryReceiptTo = From
-            m_msg.MDNRequested = True
         End If
         Importance = m_oMail.Importance
         Sensitivity = m_oMail.Sensitivity
@@ -494,13 +496,13 @@ Public Class WELLANO_Mail
 
         reOpenOlMail.ReadReceiptRequested = m_oMail.ReadReceiptRequested
 
-        If Not IsNothing(ReplyTo) AndAlso ReplyTo <> "" Then
-            pSM.ReplyRecipients.Add(ReplyTo)
-            pSM.ReplyRecipients.ResolveAll()
-        End If
-
         rSM = CreateRedemptionInst("gm.GMMailItem")
         rSM.Item = reOpenOlMail
+
+        If Not IsNothing(ReplyTo) AndAlso ReplyTo <> "" Then
+            rSM.ReplyRecipients.Add(ReplyTo)
+            rSM.ReplyRecipients.ResolveAll()
+        End If
 
         If mt.RowCount > 0 Then
             mt.GoToFirst()
@@ -801,14 +803,14 @@ Public Class WELLANO_Mail
 
     Public WriteOnly Property ReturnReadReceiptTo() As String
         Set(ByVal value As String)
-            m_msg.Fields.Item("urn:schemas:mailheader:return-receipt-to").Value = value
+            m_msg.Fields.Item("urn:schemas:mailheader:disposition-notification-to").Value = value
             m_msg.Fields.Update()
         End Set
     End Property
 
     Public WriteOnly Property ReturnDeliveryReceiptTo() As String
         Set(ByVal value As String)
-            m_msg.Fields.Item("urn:schemas:mailheader:disposition-notification-to").Value = value
+            m_msg.Fields.Item("urn:schemas:mailheader:return-receipt-to").Value = value
             m_msg.Fields.Update()
         End Set
     End Property
@@ -944,7 +946,7 @@ Public Class WELLANO_Mail
             Case WELLANO_Mail.Encoding.iso_2022_jp
                 Return "iso-2022-jp"
             Case WELLANO_Mail.Encoding.csISO2022JP
-                Return "iso-2022-kr"
+                Return "iso-2022-jp"
             Case WELLANO_Mail.Encoding.iso_2022_jp_shift_jis
                 Return "shift-jis"
             Case WELLANO_Mail.Encoding.euc_kr
