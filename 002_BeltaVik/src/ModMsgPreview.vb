@@ -240,7 +240,7 @@ Module ModMsgPreview
 
     ''' <summary>
     ''' tpl.oft must already exist in PreviewPath. With attachments, CopyEmbeddedMsgAttachment
-    ''' permanently deletes the current item after copying.
+    ''' permanently deletes its source after copying, so it gets a copy of the current item.
     ''' </summary>
     Private Sub PreviewMsg2007(ByVal OutlookApp As MSOutlook.Application)
         Dim oMail As MSOutlook.MailItem = Nothing
@@ -271,9 +271,10 @@ Module ModMsgPreview
             oMail.HTMLBody &= oCurrent.HTMLBody
             formWait.SetPercentage(40)
             If oCurrent.Attachments.Count > 0 Then
-                ' This also saves to filename; the SaveAs below overwrites it with the addressed
-                ' copy.
-                CopyEmbeddedMsgAttachment(oCurrent, oMail, previewDir & "\temp", filename)
+                ' The draft saved to filename and reopened is the copy. This also saves to
+                ' filename; the SaveAs below overwrites it with the addressed copy.
+                oCurrent.SaveAs(filename)
+                CopyEmbeddedMsgAttachment(OutlookApp.CreateItemFromTemplate(filename), oMail, previewDir & "\temp", filename)
             End If
 
             formWait.SetPercentage(50)

@@ -108,8 +108,23 @@ Public Class SendTests
         Assert.Contains(sent, Function(i) i.HTMLBody.Contains("Dear Ann, a@example.com") AndAlso i.Subject = "Offer " & token)
     End Sub
 
+    ' A read receipt asks for a disposition notification to the sender, a delivery report for a
+    ' return receipt.
+    <Theory>
+    <InlineData(True, "disposition-notification-to", "return-receipt-to")>
+    <InlineData(False, "return-receipt-to", "disposition-notification-to")>
+    Sub ReceiptRequestWritesItsOwnHeader(readReceipt As Boolean, header As String, other As String)
+        Dim draft As Outlook.MailItem = TestHost.NewMail(m, Nothing, "<p>Receipt</p>").CurrentItem
+        If readReceipt Then draft.ReadReceiptRequested = True Else draft.OriginatorDeliveryReportRequested = True
+        draft.Save()
+        Assert.True(WELLANO_SendBeltaVik.SaveEml(draft, tmp, WELLANO_Config.Deserialize(), False))
+        Dim lines = File.ReadAllLines(Path.Combine(tmp, WELLANO_Config.msgFileName)).Select(Function(l) l.ToLower())
+        Assert.Contains(header & ": sender@example.com", lines)
+        Assert.DoesNotContain(lines, Function(l) l.StartsWith(other & ":"))
+    End Sub
+
     ' The user's template, then the draft's body; its embedded picture (content id in the body) is
-    ' found by attachment position and content id.
+    ' found by attachment position and content id. The draft itself stays.
     <Fact> Sub PreviewOpensTemplateWithDraftBody()
         Dim tpl As Outlook.MailItem = m.OutlookApp.CreateItem(Outlook.OlItemType.olMailItem)
         tpl.HTMLBody = "<p>Letterhead</p>"
@@ -117,6 +132,7 @@ Public Class SendTests
         Dim pic = List("pic.png", "png")
         Dim draft = TestHost.NewMail(m, Nothing, "<p>Draft " & token & "<img src=""cid:img1""></p>").CurrentItem
         CType(draft.Attachments.Add(pic).MAPIOBJECT, OutlookStandIn.StoreAttachment)(&H3712001E) = "img1"
+        draft.Save()
         TestHost.Answering(AddressOf m.PreviewMsgButton.PerformClick)
         ' outlook.exe /f <preview>: the host was started on it (and is closed here).
         Dim host = Process.GetProcesses().Where(Function(p) IO.File.Exists("/proc/" & p.Id & "/cmdline") AndAlso
@@ -126,5 +142,7 @@ Public Class SendTests
         Dim file = Directory.GetFiles(WELLANO_Config.PreviewPath, "p*.msg").Single()
         Dim preview As Outlook.MailItem = m.OutlookApp.Session.OpenSharedItem(file)
         Assert.Matches("(?s)Letterhead.*Draft " & token & "<img src=""cid:pic.png"">", preview.HTMLBody)
+        Dim drafts = m.OutlookApp.Session.GetDefaultFolder(Outlook.OlDefaultFolders.olFolderDrafts).Items.Cast(Of Outlook.MailItem)
+        Assert.Single(drafts, Function(i) i.HTMLBody.Contains("Draft " & token))
     End Sub
 End Class
