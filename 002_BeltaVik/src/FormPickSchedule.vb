@@ -3,12 +3,15 @@ Option Explicit On
 Public Class FormPickSchedule
 
     ''' <summary>
-    ''' Carries the batch size, list size and first send time into the worker.
+    ''' Carries the batch size, list size, first send time, interval and campaign name into the
+    ''' worker, which may not read the form's controls.
     ''' </summary>
     Friend Structure scheduleStruct
         Dim nEmail As Integer
         Dim nTotalEmail As Integer
         Dim scheduleDate As DateTime
+        Dim nInterval As Integer
+        Dim campaignName As String
     End Structure
 
     Private m_nPreAddedSchedule As Integer
@@ -217,6 +220,8 @@ Public Class FormPickSchedule
                         scheduleStr.nEmail = nEmail
                         scheduleStr.nTotalEmail = nTotalEmail
                         scheduleStr.scheduleDate = scheduleDate
+                        scheduleStr.nInterval = nInterval
+                        scheduleStr.campaignName = TextBoxCampaignName.Text
                         .doWorkArg = scheduleStr
 
                         AddHandler .worker.DoWork, AddressOf AutoSchedule
@@ -304,7 +309,7 @@ Public Class FormPickSchedule
             End If
 
             If nStep = 1 Then
-                objSchedule = New Schedule(m_inspector, scheduleDate, mailingList, WELLANO_Config.MailingList, TextBoxCampaignName.Text)
+                objSchedule = New Schedule(m_inspector, scheduleDate, mailingList, WELLANO_Config.MailingList, arg.campaignName)
                 Dim AddScheduleHdl As New CreateNewScheduleCallback(AddressOf objSchedule.CreateNewSchedule)
                 ' DoWork runs on a worker thread, so the first schedule is created on the form's
                 ' thread through Invoke. A failure is only logged and the loop goes on.
@@ -323,7 +328,7 @@ Public Class FormPickSchedule
             m_waitScreen.SetPercentage(CInt(percent))
             m_waitScreen.SetStatusInfo(String.Format("Adding {0} of {1} schedules", nStep, nTotalMailingList))
 
-            scheduleDate = scheduleDate.AddMinutes(Double.Parse(ComboBoxMinutes.Text))
+            scheduleDate = scheduleDate.AddMinutes(arg.nInterval)
         Next
     End Sub
 

@@ -11,6 +11,8 @@ Public Class FormWeb
     End Sub
 
     Private Sub TextBoxURL_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxURL.Enter
+        ' Only the grey hint is replaced; an address typed before stays.
+        If TextBoxURL.ForeColor = Color.Black Then Exit Sub
         TextBoxURL.ForeColor = Color.Black
         TextBoxURL.Text = "http://"
     End Sub
