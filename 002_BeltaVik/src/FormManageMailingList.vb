@@ -16,9 +16,9 @@ Public Class FormManageMailingList
             sSessionPath = WELLANO_Config.SessionPath
             Dim subDirs() As String = IO.Directory.GetDirectories(sSessionPath)
             ' Sorting by name and taking the last entry opens the dialog in the highest-named
-            ' session folder.
+            ' session folder; with none yet, in the session path itself.
             Array.Sort(subDirs)
-            .InitialDirectory = subDirs(subDirs.Length - 1)
+            .InitialDirectory = If(subDirs.Length > 0, subDirs(subDirs.Length - 1), sSessionPath)
 
             If .ShowDialog = Windows.Forms.DialogResult.OK Then
             Else
@@ -91,7 +91,7 @@ Public Class FormManageMailingList
     End Sub
 
     Private Sub SaveFailedListButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveFailedListButton.Click
-        On Error Resume Next
+        On Error GoTo SaveFailed
         Dim oFile As New SaveFileDialog
         oFile.Filter = "Text File (*.txt) |*.txt"
         If oFile.ShowDialog = Windows.Forms.DialogResult.Cancel Then
@@ -111,6 +111,10 @@ Public Class FormManageMailingList
             Me.Cursor = Cursors.Default
             MessageBox.Show("File has been saved", "Information", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
+        Exit Sub
+SaveFailed:
+        Me.Cursor = Cursors.Default
+        MessageBox.Show(Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
     End Sub
 
     ''' <summary>
@@ -252,7 +256,7 @@ Public Class FormManageMailingList
     End Sub
 
     Private Sub ExcludeListButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExcludeListButton.Click
-        On Error Resume Next
+        On Error GoTo ExcludeFailed
         Dim oFile As New SaveFileDialog
         oFile.Filter = "Text Files (*.txt, *.text)|*.txt; *.text"
         oFile.InitialDirectory = WELLANO_Config.MailingListDir
@@ -262,6 +266,8 @@ Public Class FormManageMailingList
             Dim Row As DataGridViewRow
             Dim [rem] As String
 
+            ' A black list entry that fails (such as the grid's empty new row) is skipped.
+            On Error Resume Next
             For Each Row In BlackListView.Rows
                 [rem] = Trim(Row.Cells(0).Value)
                 ' A "*" in a black list entry becomes the "%" wildcard of DataTable LIKE. So
@@ -282,6 +288,7 @@ Public Class FormManageMailingList
                 ' clicks run before the loop ends.
                 Application.DoEvents()
             Next
+            On Error GoTo ExcludeFailed
 
             Dim sw As New IO.StreamWriter(oFile.FileName)
             sw.AutoFlush = True
@@ -297,6 +304,10 @@ Public Class FormManageMailingList
 
             MessageBox.Show("File has been saved", "Information", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
+        Exit Sub
+ExcludeFailed:
+        Me.Cursor = Cursors.Default
+        MessageBox.Show(Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
     End Sub
 
     Private Sub LoadDuplicateList(ByVal file As String)
@@ -440,10 +451,11 @@ Public Class FormManageMailingList
     End Function
 
     Private Sub SplitListSaveButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SplitListSaveButton.Click
-        ' Both boxes must hold whole numbers. The implicit conversion throws on other text and
-        ' nothing here catches it.
-        Dim PerFile As Integer = SplitListNumRecPerFileTextBox.Text
-        Dim Total As Integer = SplitListTotalRecTextBox.Text
+        ' A box that does not hold a whole number counts as 0, which the checks below refuse.
+        Dim PerFile As Integer
+        Dim Total As Integer
+        Integer.TryParse(SplitListNumRecPerFileTextBox.Text, PerFile)
+        Integer.TryParse(SplitListTotalRecTextBox.Text, Total)
         Dim MailingList As String
         Dim MailingListExt As String
         Dim MailingListBase As String

@@ -25,6 +25,8 @@ Public Class FormText
     End Sub
 
     Private Sub TextBoxHTMLSource_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxHTMLSource.Enter
+        ' Only the gray placeholder is cleared, on the first entry; text entered since stays.
+        If TextBoxHTMLSource.ForeColor <> Color.DarkGray Then Return
         TextBoxHTMLSource.ForeColor = Color.Black
         TextBoxHTMLSource.Text = ""
     End Sub

@@ -12,9 +12,10 @@ Module ModMailingList
         Dim sLine As String = String.Empty
 
         ' Blank and whitespace-only leading lines are skipped; the loop stops at the first line
-        ' with text.
+        ' with text, or at the end of the file (an empty list counts as having a header).
         While sLine = String.Empty
             sLine = sr.ReadLine()
+            If sLine Is Nothing Then Exit While
             sLine = sLine.Trim()
             If sLine.Length > 0 Then
                 If sLine.IndexOf("@") > 0 Then
@@ -31,9 +32,8 @@ Module ModMailingList
 
 
     Function GetMailingListSize(ByRef hasHeader As Boolean, ByVal mailingListFile As String) As Integer
-        ' Errors are swallowed. If the query fails, i keeps 0 and the function returns 0. With a
-        ' header the text driver leaves the header row out of COUNT(*).
-        On Error Resume Next
+        ' Errors are not caught here and pass to the caller. With a header the text driver leaves
+        ' the header row out of COUNT(*).
         Dim adapter As OleDbDataAdapter
         Dim sDir As String
         Dim table As DataTable
@@ -102,8 +102,8 @@ Module ModMailingList
 
     ''' <summary>
     ''' Exports the distribution list to a CSV under DistListPath and records it in
-    ''' WELLANO_Config.MailingList, then splits it as a CSV with a header. A canceled export returns an
-    ''' empty list.
+    ''' WELLANO_Config.MailingList, then splits it as a CSV with a header. A canceled or failed export
+    ''' returns an empty list.
     ''' </summary>
     Function SplitDL(ByVal iRecPerFile As Integer, ByVal iTotalRec As Integer, ByVal dlEntryId As String) As ArrayList
         Dim arr As New ArrayList

@@ -91,6 +91,8 @@ Public Class WELLANO_DL
 
   Public Sub RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
     ' Releases WaitTilExported. This must run on every path, because nothing else ends that loop.
+    ' A failed export counts as canceled, so callers do not take the partial file.
+    If Not IsNothing(e.Error) Then cancel = True
     taskCompleted.Set()
   End Sub
 
@@ -148,7 +150,7 @@ Public Class WELLANO_DL
             memName = safeDL.GetMember(i).Name
             addrs = safeDL.GetMember(i).Address
 
-            addrs = addrs.Trim()
+            addrs = Trim(addrs)
             If Not IsNothing(memName) Then
 
               If memName.Length > 0 Then memName = memName.Replace(",", " ")
@@ -173,7 +175,7 @@ Public Class WELLANO_DL
             addrs = safeDL.GetMember(i).Address
             addrs = Trim(addrs)
             memName = safeDL.GetMember(i).Name
-            If memName.Length > 0 Then
+            If Len(memName) > 0 Then
               memName = Replace(memName, ",", " ")
             End If
 
@@ -192,7 +194,7 @@ Public Class WELLANO_DL
               Else
                 ' Later occurrences are queued as "Name<address>", or as the bare address when the
                 ' name is empty or contains "@". Each one is resolved right after it is added.
-                If memName.Length > 0 And memName.IndexOf("@") < 0 Then
+                If Len(memName) > 0 AndAlso memName.IndexOf("@") < 0 Then
                   safemails.Add(memName + "<" + addrs + ">")
                 Else
                   safemails.Add(addrs)
@@ -227,6 +229,8 @@ Public Class WELLANO_DL
       WELLANO_Config.runtime.log("ExportDL::number of items removed = " & removeCount)
       WELLANO_Config.runtime.log("ExportDL::number of items exported = " & exportCount)
       WELLANO_Config.runtime.log(ex.ToString)
+      ' The worker reports the failure to RunWorkerCompleted, which marks the export canceled.
+      Throw
 
     Finally
       If Not IsNothing(exportFile) Then

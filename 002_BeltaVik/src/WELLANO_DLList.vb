@@ -8,6 +8,7 @@ Public Class WELLANO_DLList
   Private WithEvents m_pickDL As BeltaVikHelp.GM_FrmOutlookFolder
   Private m_frequentPhaseDropDown As AddinExpress.MSO.ADXCommandBarDropDownList
   Private m_sDLEntryId As String
+  Private m_sDLPath As String = ""
 
   'property list
   Friend Sub ShowDialog(ByVal outlookApp As Outlook.Application,
@@ -56,8 +57,9 @@ Public Class WELLANO_DLList
   Friend ReadOnly Property DLPath() As String
     'this property returns the full path of the selected DL
     Get
-      ' Errors are swallowed here. Note that m_pickDL is set to Nothing once the picker closes.
+      ' Errors are swallowed here. Once the picker has closed, the path kept on OK is returned.
       On Error Resume Next
+      If IsNothing(m_pickDL) Then Return m_sDLPath
       If m_pickDL.selectedItems.Count() = 0 Then
         DLPath = ""
         Return DLPath
@@ -76,6 +78,7 @@ Public Class WELLANO_DLList
         With m_outlookApp.ActiveInspector()
           .CurrentItem.To = m_pickDL.selectedItems(0).path
           m_sDLEntryId = m_pickDL.selectedItems(0).entryId
+          m_sDLPath = m_pickDL.selectedItems(0).path
 
           ' Stored as "path,DL,entryId", e.g. "Contacts/Team,DL,<entry id>".
           WELLANO_Config.MailingList = m_pickDL.selectedItems(0).path + ",DL," + m_sDLEntryId
@@ -134,6 +137,7 @@ Public Class WELLANO_DLList2007
   Private WithEvents m_pickDL As BeltaVikHelp.GM_FrmOutlookFolder
   Private m_frequentPhaseDropDown As AddinExpress.MSO.ADXRibbonDropDown
   Private m_sDLEntryId As String
+  Private m_sDLPath As String = ""
 
   'property list
   Friend Sub ShowDialog(ByVal outlookApp As Outlook.Application,
@@ -176,6 +180,7 @@ Public Class WELLANO_DLList2007
     'this property returns the full path of the selected DL
     Get
       On Error Resume Next
+      If IsNothing(m_pickDL) Then Return m_sDLPath
       If m_pickDL.selectedItems.Count() = 0 Then
         DLPath = ""
         Return DLPath
@@ -193,6 +198,7 @@ Public Class WELLANO_DLList2007
         With m_outlookApp.ActiveInspector()
           .CurrentItem.To = m_pickDL.selectedItems(0).path
           m_sDLEntryId = m_pickDL.selectedItems(0).entryId
+          m_sDLPath = m_pickDL.selectedItems(0).path
 
           WELLANO_Config.MailingList = m_pickDL.selectedItems(0).path + ",DL," + m_sDLEntryId
           LoadMailMergeForDL()

@@ -213,4 +213,18 @@ Public Class AddinJobsTests
                                                                    End Sub)
         Assert.Equal("<b>new</b>", mail.HTMLBody)
     End Sub
+
+    ' Only the placeholder goes when the box is entered; pasted source stays when focus comes back.
+    <Fact> Sub AddHtmlKeepsTheSourceWhenTheBoxIsEnteredAgain()
+        Dim mail = NewMail(m, Nothing, "<p>old</p>").CurrentItem
+        Answering(AddressOf m.RibbonTabAddHTMLButton.PerformClick, Sub(f)
+                                                                       Dim t = CType(f, FormText)
+                                                                       t.TextBoxHTMLSource.Focus()
+                                                                       t.TextBoxHTMLSource.Text = "<b>new</b>"
+                                                                       t.ButtonAddHTML.Focus()
+                                                                       t.TextBoxHTMLSource.Focus()
+                                                                       t.ButtonAddHTML.PerformClick()
+                                                                   End Sub)
+        Assert.Equal("<b>new</b>", mail.HTMLBody)
+    End Sub
 End Class

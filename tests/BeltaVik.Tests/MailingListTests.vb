@@ -6,12 +6,14 @@ Imports BeltaVik
 
 ' Issue 13: the list choosers and the distribution-list picker from their ribbon buttons,
 ' FormManageMailingList's four tools and ModMailingList's size and split, on small lists made here.
-' A file dialog is answered with the next queued file name, a chooser by its setup, a message box closed.
+' A file dialog is answered with the next queued file name, a chooser by its setup, an overwrite prompt
+' with OK, another message box closed (its text kept in said).
 Public Class MailingListTests
     Implements IDisposable
     ReadOnly tmp As String = Fresh()
     ReadOnly m As AddinModule = StartAddin(False)
     ReadOnly files As New Queue(Of String)
+    ReadOnly said As New List(Of String) ' the texts of the message boxes answered by Run
     ReadOnly mail As Outlook.MailItem
 
     Sub New()
@@ -43,7 +45,10 @@ Public Class MailingListTests
                                   f.BeginInvoke(New Action(AddressOf CType(f.AcceptButton, Button).PerformClick))
                               ElseIf TypeOf f Is FormSelTextList Then
                                   f.BeginInvoke(Sub() setup(f))
+                              ElseIf MessageText(f).EndsWith("already exists. Do you want to overwrite it?") Then
+                                  TestHost.Press(f, DialogResult.OK)
                               Else
+                                  said.Add(MessageText(f))
                                   f.Close()
                               End If
                           End Sub)
@@ -135,14 +140,32 @@ Public Class MailingListTests
         Assert.Equal({"ann@x.org", "bob@x.org", "cat@x.org"}, Lines(saved))
     End Sub
 
-    <Fact> Sub ToolKeepsFailedAddresses()
-        Dim session = Directory.CreateDirectory(Path.Combine(WELLANO_Config.SessionPath, "010101_1")).FullName
+    ' Also on first use, before the session path has any session folder.
+    <Theory, InlineData(True), InlineData(False)> Sub ToolKeepsFailedAddresses(sessionFolder As Boolean)
+        Dim session = If(sessionFolder, Directory.CreateDirectory(Path.Combine(WELLANO_Config.SessionPath, "010101_1")).FullName, tmp)
         Dim saved = Path.Combine(tmp, "failed.txt")
         System.IO.File.WriteAllLines(Path.Combine(session, "report.txt"), {"ann@x.org,Sent", "bob@x.org,Failed", "cat@x.org,Failed"})
         files.Enqueue(Path.Combine(session, "report.txt"))
         files.Enqueue(saved)
         Press(Tools(), "BrowseButton", "SaveFailedListButton")
         Assert.Equal({"bob@x.org", "cat@x.org"}, Lines(saved))
+    End Sub
+
+    ' A list that cannot be read or a file that cannot be written is reported, not "saved".
+    <Fact> Sub ToolsReportASaveThatFailed()
+        Dim saved = Path.Combine(tmp, "kept.txt")
+        files.Enqueue(List("black.txt", "eve@y.org"))
+        files.Enqueue(saved)
+        Press(Tools(), "BrowseBlackListButton", "ExcludeListButton") ' no master list picked
+        Assert.False(System.IO.File.Exists(saved))
+        System.IO.File.WriteAllLines(Path.Combine(tmp, "report.txt"), {"bob@x.org,Failed"})
+        files.Enqueue(Path.Combine(tmp, "report.txt"))
+        files.Enqueue(saved)
+        Using open As New FileStream(saved, FileMode.Create, FileAccess.ReadWrite, FileShare.None) ' open in another program
+            Press(Tools(), "BrowseButton", "SaveFailedListButton")
+        End Using
+        Assert.Equal(2, said.Count)
+        Assert.DoesNotContain("File has been saved", said)
     End Sub
 
     <Fact> Sub ToolExcludesByPattern()
@@ -163,6 +186,37 @@ Public Class MailingListTests
         Assert.Equal({"a@x.org", "b@x.org"}, Lines(Path.Combine(tmp, "all_1.txt")))
         Assert.Equal({"e@x.org"}, Lines(Path.Combine(tmp, "all_3.txt")))
         Assert.False(System.IO.File.Exists(Path.Combine(tmp, "all_4.txt")))
+    End Sub
+
+    <Theory, InlineData("ten"), InlineData("")> Sub ToolSplitWantsANumberPerFile(perFile As String)
+        files.Enqueue(List("all.txt", "a@x.org", "b@x.org", "c@x.org"))
+        Dim f = Tools()
+        Press(f, "SplitListBrowseButton")
+        f.SplitListNumRecPerFileTextBox.Text = perFile
+        Press(f, "SplitListSaveButton")
+        Assert.Equal({"Number of emails per file must be at least 1"}, said)
+        Assert.False(System.IO.File.Exists(Path.Combine(tmp, "all_1.txt")))
+    End Sub
+
+    <Theory, InlineData(""), InlineData(" " & vbLf & vbLf)> Sub SizeOfAnEmptyList(text As String)
+        Dim file = Path.Combine(tmp, "empty.txt")
+        System.IO.File.WriteAllText(file, text)
+        Dim hasHeader As Boolean = False
+        Assert.Equal(0, ModMailingList.GetMailingListSize(hasHeader, file))
+        Assert.True(ModMailingList.HasHeader(file))
+    End Sub
+
+    ' A list that no longer exists (deleted in Outlook since it was picked) gives no parts to send.
+    <Fact> Sub SplitOfAMissingDistListGivesNoParts()
+        Dim dl = NewDistList("Ann <ann@x.org>", "Bob <bob@x.org>", "Cat <cat@x.org>")
+        Dim id = dl.EntryID
+        dl.Delete()
+        dl.Delete() ' from Deleted Items too
+        Dim before = WELLANO_Config.MailingList
+        Dim parts As ArrayList = Nothing
+        Answering(Sub() parts = ModMailingList.SplitList(2, 3, "", True, id))
+        Assert.Empty(parts)
+        Assert.Equal(before, WELLANO_Config.MailingList)
     End Sub
 
     <Fact> Sub SizeAndSplitOfTextCsvAndDistList()
