@@ -88,6 +88,7 @@ Public Class FormManageMailingList
         Dim brush As New Drawing.SolidBrush(Me.FailedListView.RowHeadersDefaultCellStyle.ForeColor)
         Dim s As String = (e.RowIndex + 1).ToString(System.Globalization.CultureInfo.CurrentUICulture)
         e.Graphics.DrawString(s, Me.FailedListView.DefaultCellStyle.Font, brush, e.RowBounds.Location.X + 15, e.RowBounds.Location.Y + 4)
+        brush.Dispose()
     End Sub
 
     Private Sub SaveFailedListButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveFailedListButton.Click
@@ -253,6 +254,7 @@ SaveFailed:
         Dim brush As New Drawing.SolidBrush(Me.BlackListView.RowHeadersDefaultCellStyle.ForeColor)
         Dim s As String = (e.RowIndex + 1).ToString(Globalization.CultureInfo.CurrentUICulture)
         e.Graphics.DrawString(s, Me.BlackListView.DefaultCellStyle.Font, brush, e.RowBounds.Location.X + 10, e.RowBounds.Location.Y + 4)
+        brush.Dispose()
     End Sub
 
     Private Sub ExcludeListButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExcludeListButton.Click
@@ -405,6 +407,7 @@ ExcludeFailed:
         Dim brush As New Drawing.SolidBrush(Me.RemDuplicateListView.RowHeadersDefaultCellStyle.ForeColor)
         Dim s As String = (e.RowIndex + 1).ToString(System.Globalization.CultureInfo.CurrentUICulture)
         e.Graphics.DrawString(s, Me.RemDuplicateListView.DefaultCellStyle.Font, brush, e.RowBounds.Location.X + 10, e.RowBounds.Location.Y + 4)
+        brush.Dispose()
     End Sub
 
     Private Sub SplitListButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SplitListButton.Click
@@ -478,27 +481,33 @@ ExcludeFailed:
         Dim LineCount As Integer
         Dim SrtReader As New IO.StreamReader(SplitListFilePathTextBox.Text)
         Dim FileOut As String
-        Do
-            FileCount += 1
-            ' A master list C:\lists\list.txt gives C:\lists\list_1.txt, list_2.txt and so on. An
-            ' existing file with the same name is overwritten.
-            FileOut = MailingList & "\" & MailingListBase & "_" & FileCount.ToString & MailingListExt
-            Dim swrite As New IO.StreamWriter(FileOut)
-            swrite.AutoFlush = True
-            ' The counter rises even when the reader is at its end, so the outer loop always
-            ' reaches Total and stops. With Total 250 and PerFile 100 this gives files of 100, 100
-            ' and 50 lines, i.e. the rounded-up quotient of Total by PerFile.
-            For L As Integer = 0 To PerFile - 1
-                LineCount += 1
-                If SrtReader.EndOfStream = True Then
-                    Exit For
-                End If
-                swrite.WriteLine(SrtReader.ReadLine)
-            Next
-            swrite.Close()
-        Loop Until LineCount >= Total
-        SrtReader.Close()
-        Me.Cursor = Cursors.Default
+        Dim swrite As IO.StreamWriter = Nothing
+        Try
+            Do
+                FileCount += 1
+                ' A master list C:\lists\list.txt gives C:\lists\list_1.txt, list_2.txt and so on. An
+                ' existing file with the same name is overwritten.
+                FileOut = MailingList & "\" & MailingListBase & "_" & FileCount.ToString & MailingListExt
+                swrite = New IO.StreamWriter(FileOut)
+                swrite.AutoFlush = True
+                ' The counter rises even when the reader is at its end, so the outer loop always
+                ' reaches Total and stops. With Total 250 and PerFile 100 this gives files of 100, 100
+                ' and 50 lines, i.e. the rounded-up quotient of Total by PerFile.
+                For L As Integer = 0 To PerFile - 1
+                    LineCount += 1
+                    If SrtReader.EndOfStream = True Then
+                        Exit For
+                    End If
+                    swrite.WriteLine(SrtReader.ReadLine)
+                Next
+                swrite.Close()
+            Loop Until LineCount >= Total
+        Finally
+            ' Also when a part cannot be created or written: both files and the cursor are released.
+            If swrite IsNot Nothing Then swrite.Close()
+            SrtReader.Close()
+            Me.Cursor = Cursors.Default
+        End Try
         MessageBox.Show(FileCount.ToString & " smaller files has been created", "Information", MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
