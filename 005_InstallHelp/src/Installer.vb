@@ -203,8 +203,8 @@ Public Class Installer
                 For Each p In p_list
                     processed += 1
                     If Not p.HasExited Then
-                        Select Case p.StartInfo.WindowStyle
-                            Case ProcessWindowStyle.Hidden
+                        Select Case p.MainWindowHandle
+                            Case IntPtr.Zero
                                 p.Kill()
 
                             Case Else
@@ -385,8 +385,8 @@ Public Class Installer
                         Try
                             ' Access-denied errors are swallowed here so that one protected
                             ' process does not stop the loop over the rest.
-                            Select Case p.StartInfo.WindowStyle
-                                Case ProcessWindowStyle.Hidden
+                            Select Case p.MainWindowHandle
+                                Case IntPtr.Zero
                                     p.Kill()
 
                                 Case Else

@@ -123,6 +123,7 @@ Public Class InstallerTests
     Sub ConnectFailsWhenTheDllIsNotRegistered(name As String, content As String)
         If content IsNot Nothing Then File.WriteAllText(name, content)
         Dim hadUserKey = Registry.CurrentUser.OpenSubKey(AddIn) IsNot Nothing
+        Dim oldValue = Registry.CurrentUser.OpenSubKey(AddIn)?.GetValue("LoadBehavior")
         Using k = Registry.CurrentUser.CreateSubKey(AddIn)
             k.SetValue("LoadBehavior", 2)
         End Using
@@ -133,7 +134,7 @@ Public Class InstallerTests
             Assert.DoesNotContain("success", log)
             Assert.Contains("Register " & Path.Combine(tmp, name) & " failed", log)
         Finally
-            If Not hadUserKey Then Registry.CurrentUser.DeleteSubKeyTree(AddIn, False)
+            If Not hadUserKey Then Registry.CurrentUser.DeleteSubKeyTree(AddIn, False) Else If oldValue IsNot Nothing Then Registry.CurrentUser.CreateSubKey(AddIn).SetValue("LoadBehavior", oldValue)
         End Try
     End Sub
 
@@ -151,11 +152,15 @@ Public Class InstallerTests
         End Try
     End Sub
 
-    <Fact> Sub KillEndsProcessesOfThatName()
+    ' A process without a main window is ended, also one that does not answer a request to close.
+    <Theory>
+    <InlineData("/bin/sleep", "30")>
+    <InlineData("/bin/sh", "-c ""trap '' INT TERM; for i in 1 2 3 4 5 6 7 8 9 10; do sleep 1; done""")>
+    Sub KillEndsProcessesOfThatName(program As String, args As String)
         Dim name = "ihkill" & Process.GetCurrentProcess().Id
-        File.Copy("/bin/sleep", Path.Combine(tmp, name))
+        File.Copy(program, Path.Combine(tmp, name))
         Shell("chmod +x " & Path.Combine(tmp, name), AppWinStyle.Hide, True)
-        Dim p = Process.Start(Path.Combine(tmp, name), "30")
+        Dim p = Process.Start(Path.Combine(tmp, name), args)
         app.Kill(name)
         Assert.True(p.WaitForExit(3000))
         Assert.Contains("[1 of 1] has exited", LogText())
