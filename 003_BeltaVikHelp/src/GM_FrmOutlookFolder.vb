@@ -403,31 +403,31 @@ Partial Public Class GM_FrmOutlookFolder
     Private Sub DisplayDLs(ByVal folder As Outlook.MAPIFolder, ByVal node As TreeNode)
         On Error Resume Next
 
-        Dim dataListNode As TreeNode
+        Dim distListNode As TreeNode
         Dim filterString As String
         filterString = "[Message Class] = '" + GM_OutlookUtil.GetMessageClass(Outlook.OlItemType.olDistributionListItem) + "'"
-        Dim throwDL As Outlook.DistListItem
-        Dim dataLists As Outlook.Items
+        Dim distList As Outlook.DistListItem
+        Dim distLists As Outlook.Items
 
         ' Only items whose message class matches the distribution list class are enumerated.
-        dataLists = folder.Items.Restrict(filterString)
+        distLists = folder.Items.Restrict(filterString)
 
-        For i As Integer = 1 To dataLists.Count()
-            throwDL = CType(dataLists.Item(i), Outlook.DistListItem)
+        For i As Integer = 1 To distLists.Count()
+            distList = CType(distLists.Item(i), Outlook.DistListItem)
 
-            dataListNode = node.Nodes.Add(throwDL.DLName)
+            distListNode = node.Nodes.Add(distList.DLName)
             ' A list node's Tag is the list EntryID, which CmdOK_Click looks up to check the pick.
-            dataListNode.Tag = throwDL.EntryID
-            dataListNode.ForeColor = itemForeColor
-            dataListNode.ImageIndex = getDefaultItemIcon(Outlook.OlItemType.olDistributionListItem)
+            distListNode.Tag = distList.EntryID
+            distListNode.ForeColor = itemForeColor
+            distListNode.ImageIndex = getDefaultItemIcon(Outlook.OlItemType.olDistributionListItem)
 
-            dataListNode.SelectedImageIndex = dataListNode.ImageIndex
+            distListNode.SelectedImageIndex = distListNode.ImageIndex
 
-            GM_OutlookUtil.Nil(throwDL)
+            GM_OutlookUtil.Nil(distList)
         Next
 
-        GM_OutlookUtil.Nil(dataLists)
-        GM_OutlookUtil.Nil(throwDL)
+        GM_OutlookUtil.Nil(distLists)
+        GM_OutlookUtil.Nil(distList)
     End Sub
     Public Sub Serialize(ByVal fileName As String)
         ' FileMode.Create replaces any existing file. Each selected item is written with "id" and
