@@ -369,10 +369,10 @@ Partial Public Class GM_FrmOutlookFolder
         'filter the table
         tableFilter = myTable.Filter
         tableFilter.Clear()
-        searchMain = CType(tableFilter.SetKind(Redemption.RestrictionKind.RES_PROPERTY), Redemption.RestrictionProperty)
+        searchMain = tableFilter.SetKind(Redemption.RestrictionKind.RES_PROPERTY)
 
 
-        searchMain.ulPropTag = &H1A001E
+        searchMain.ulPropTag = GM_OutlookUtil.MAPIProp.PR_MESSAGE_CLASS
 
         searchMain.relop = Redemption.PropsRelop.RELOP_EQ
         searchMain.lpProp = GM_OutlookUtil.GetMessageClass(itemType)
