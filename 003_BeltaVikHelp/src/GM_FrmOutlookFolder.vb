@@ -383,15 +383,13 @@ Partial Public Class GM_FrmOutlookFolder
 
 
         folderContains = myTable.RowCount
-        Dim objAction As Object
+        Dim objRow As Object
         If folderContains > 0 Then
             myTable.GoToFirst()
 
             Do
-                objAction = myTable.GetRow()
-
-                IsNothing(objAction)
-            Loop Until IsNothing(objAction)
+                objRow = myTable.GetRow()
+            Loop Until IsNothing(objRow)
 
         End If
         GM_OutlookUtil.Nil(myTable)
