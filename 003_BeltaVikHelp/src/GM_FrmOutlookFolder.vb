@@ -477,7 +477,7 @@ Partial Public Class GM_FrmOutlookFolder
             Dim entryID As String = CStr(OutlookTreeView.SelectedNode.Tag)
             ' Folder nodes also carry EntryIDs. A folder ID either fails to resolve, leaving oItem
             ' Nothing, or gives a non-list message class, and both cases get the warning.
-            oItem = CType(oApp.Session, Outlook._NameSpace).GetItemFromID(entryID)
+            oItem = oApp.Session.GetItemFromID(entryID)
 
             ' The comparison is exact and case-sensitive against "IPM.DistList".
             If IsNothing(oItem) OrElse oItem.MessageClass <> "IPM.DistList" Then
