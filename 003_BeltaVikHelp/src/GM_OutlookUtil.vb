@@ -130,7 +130,7 @@ Public Class GM_OutlookUtil
         NamedProperty = rUtil.GetIDsFromNames(item.MAPIOBJECT, "{00020386-0000-0000-C000-000000000046}", name, True)
         ' GetIDsFromNames gives a tag whose type part is 0. Adding &H1E (30, PT_STRING8) makes
         ' the value an 8-bit string. For example, &H80010000 becomes &H8001001E.
-        NamedProperty = NamedProperty + &H1E
+        NamedProperty = NamedProperty + PropType.PT_STRING8
         rUtil.HrSetOneProp(item.MAPIOBJECT, NamedProperty, value, True)
     End Sub
 
@@ -141,7 +141,7 @@ Public Class GM_OutlookUtil
     Public Sub SetCustomProperty(appGuid As String, item As Object, name As String, value As String)
         Dim NamedProperty As Integer
         NamedProperty = rUtil.GetIDsFromNames(item.MAPIOBJECT, appGuid, name, True)
-        NamedProperty = NamedProperty + &H1E
+        NamedProperty = NamedProperty + PropType.PT_STRING8
         rUtil.HrSetOneProp(item.MAPIOBJECT, NamedProperty, value, True)
     End Sub
 
@@ -153,7 +153,7 @@ Public Class GM_OutlookUtil
         Dim NamedProperty As Integer
         Dim ret As String
         NamedProperty = rUtil.GetIDsFromNames(item.MAPIOBJECT, appGuid, name, True)
-        NamedProperty = NamedProperty + &H1E
+        NamedProperty = NamedProperty + PropType.PT_STRING8
         ret = rUtil.HrGetOneProp(item.MAPIOBJECT, NamedProperty)
         GetCustomProperty = ret
         Return ret
@@ -237,7 +237,7 @@ Public Class GM_OutlookUtil
         End If
         With item
             NamedProperty = .GetIDsFromNames("{FFF40745-D92F-4C11-9E14-92701F001EB3}", "CustomProp")
-            NamedProperty = NamedProperty + &H1E
+            NamedProperty = NamedProperty + PropType.PT_STRING8
             item(NamedProperty) = value
             .Save()
         End With
@@ -268,7 +268,7 @@ Public Class GM_OutlookUtil
         If Not item Is Nothing Then
             With item
                 NamedProperty = .GetIDsFromNames("{FFF40745-D92F-4C11-9E14-92701F001EB3}", "CustomProp")
-                NamedProperty = NamedProperty + &H1E
+                NamedProperty = NamedProperty + PropType.PT_STRING8
                 ret = item(NamedProperty)
             End With
         End If
