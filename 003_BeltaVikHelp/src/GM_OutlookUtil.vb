@@ -151,12 +151,9 @@ Public Class GM_OutlookUtil
     ''' </summary>
     Public Function GetCustomProperty(appGuid As String, item As Object, name As String) As String
         Dim NamedProperty As Integer
-        Dim ret As String
         NamedProperty = rUtil.GetIDsFromNames(item.MAPIOBJECT, appGuid, name, True)
         NamedProperty = NamedProperty + PropType.PT_STRING8
-        ret = rUtil.HrGetOneProp(item.MAPIOBJECT, NamedProperty)
-        GetCustomProperty = ret
-        Return ret
+        Return rUtil.HrGetOneProp(item.MAPIOBJECT, NamedProperty)
     End Function
 
     Public Shared Function GetMessageClass(oType As Outlook.OlItemType) As String
@@ -289,9 +286,7 @@ Public Class GM_OutlookUtil
     ''' that is not numeric throws.
     ''' </summary>
     Public Shared Function GetOutlookVersionNum(oVersion As String) As Integer
-        Dim Parts As String() = oVersion.Split("."c)
-
-        Return Parts(0)
+        Return oVersion.Split("."c)(0)
     End Function
 
     Public Enum OutlookVersion
