@@ -111,7 +111,6 @@ Public Class Reports
 
 #Region "Add Node"
     Private Function AddNode(ByVal nodeName As String, ByVal folders() As String, ByVal startDate As Date, ByVal endDate As Date, Optional ByVal noDateInterval As Boolean = False) As TreeNode
-        Dim rDtoryFullPath As String
         Dim node As TreeNode
         Dim rDtory As DirectoryInfo
         Dim iStartDate As TimeSpan = New TimeSpan(startDate.Ticks)
@@ -131,7 +130,6 @@ Public Class Reports
         System.Array.Sort(folders)
         System.Array.Reverse(folders)
 
-        Dim repFile As String 'report.html
         Dim lgFile As String  'beltavik.log
         Dim reportName As String
 
@@ -143,7 +141,6 @@ Public Class Reports
         For Each folder As String In folders
             If Directory.Exists(folder) Then
                 rDtory = New DirectoryInfo(folder)
-                rDtoryFullPath = rDtory.Name
                 lgFile = String.Format(reportDotLog, folder)
                 ' Folders without beltavik.log are skipped and are not counted in the group label.
                 If File.Exists(lgFile) Then
