@@ -111,7 +111,7 @@ Public Class ScheduleView
                 DataGridViewSchedule.Rows.Remove(r)
                 Dim changes As Object = dt.GetChanges(DataRowState.Deleted)
                 If Not IsNothing(changes) Then
-                    Dim ret As Integer = dataAdapter.Update(changes)
+                    dataAdapter.Update(changes)
                     dt.AcceptChanges()
                     ButtonSave.Enabled = False
                 End If
@@ -164,7 +164,7 @@ Public Class ScheduleView
     Private Sub ButtonSave_Click(sender As Object, e As EventArgs) Handles ButtonSave.Click
         Dim changes As Object = dt.GetChanges(DataRowState.Deleted)
         If Not IsNothing(changes) Then
-            Dim ret As Integer = dataAdapter.Update(changes)
+            dataAdapter.Update(changes)
             dt.AcceptChanges()
             ButtonSave.Enabled = False
         End If
