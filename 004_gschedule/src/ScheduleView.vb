@@ -196,7 +196,7 @@ Public Class ScheduleView
                 ElseIf mItem.Attachments.Count > 0 Then
                     Dim intTags(1) As Object
                     Dim mTable As Redemption.MAPITable = mItem.Attachments.MAPITable
-                    Dim cid As Integer, tag As String
+                    Dim attachNum As Integer, contentId As String
                     With mTable
                         intTags(0) = &HE210003 ' attachment number
                         intTags(1) = &H3712001E ' content id
@@ -208,23 +208,23 @@ Public Class ScheduleView
                             Do
                                 mapiRow = .GetRow
                                 If Not IsNothing(mapiRow) Then
-                                    tag = mapiRow(1)
-                                    cid = mapiRow(0)
-                                    ' Outlook's Attachments collection is 1-based, while cid holds
+                                    contentId = mapiRow(1)
+                                    attachNum = mapiRow(0)
+                                    ' Outlook's Attachments collection is 1-based, while attachNum holds
                                     ' the MAPI attachment number, hence the + 1.
-                                    Dim attachment As Outlook.Attachment = mItem.Item.Attachments.Item(cid + 1)
+                                    Dim attachment As Outlook.Attachment = mItem.Item.Attachments.Item(attachNum + 1)
                                     Dim newFile As String = aF & "/" & attachment.FileName
                                     ' An existing file is kept, so clicking the same row again
                                     ' reuses the images already saved.
                                     If Not IO.File.Exists(newFile) Then attachment.SaveAsFile(newFile)
-                                    If body.IndexOf(tag) > 0 Then
+                                    If body.IndexOf(contentId) > 0 Then
                                         attachedImage += 1
                                         ' Each inline image's "cid:" reference is pointed at the
                                         ' saved local file so the browser can show it. These
                                         ' images are counted so the label lists only real
                                         ' attachments. For example, 3 attachments of which 2 are
                                         ' inline show ": 1".
-                                        body = body.Replace("cid:" & tag, newFile)
+                                        body = body.Replace("cid:" & contentId, newFile)
                                     End If
                                     attachment = Nothing
                                 End If
