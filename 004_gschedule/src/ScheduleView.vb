@@ -324,20 +324,20 @@ Public Class ScheduleView
     ''' </summary>
     Private Sub DataGridViewSchedule_CellValueNeeded(sender As Object, e As System.Windows.Forms.DataGridViewCellValueEventArgs) Handles DataGridViewSchedule.CellValueNeeded
         If e.RowIndex < 0 Then Exit Sub
-        Dim cell As DataGridViewRow = DataGridViewSchedule.Rows(e.RowIndex)
-        Select Case cell.Cells("Run Status").Value
+        Dim r As DataGridViewRow = DataGridViewSchedule.Rows(e.RowIndex)
+        Select Case r.Cells("Run Status").Value
             Case ScheduleStatus.Errorred
                 e.Value = My.Resources.mail_stopped.ToBitmap()
-                cell.Cells("Status").Style.Font = boldStatusFont
-                cell.Cells("Status").Style.ForeColor = Color.Red
+                r.Cells("Status").Style.Font = boldStatusFont
+                r.Cells("Status").Style.ForeColor = Color.Red
             Case ScheduleStatus.Done
                 e.Value = My.Resources.mail_sent.ToBitmap()
-                cell.Cells("Status").Style.Font = boldStatusFont
-                cell.Cells("Status").Style.ForeColor = Color.Green
+                r.Cells("Status").Style.Font = boldStatusFont
+                r.Cells("Status").Style.ForeColor = Color.Green
             Case Else
                 e.Value = My.Resources.mail_closed.ToBitmap()
-                cell.Cells("Status").Style.Font = regularStatusFont
-                cell.Cells("Status").Style.ForeColor = Color.Black
+                r.Cells("Status").Style.Font = regularStatusFont
+                r.Cells("Status").Style.ForeColor = Color.Black
         End Select
     End Sub
 
