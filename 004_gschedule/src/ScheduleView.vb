@@ -258,14 +258,14 @@ Public Class ScheduleView
             Else
                 ' The saved file is loaded as raw text into the message stream so CDO parses it as
                 ' a MIME message.
-                Dim mItem As New CDO.Message, str As New IO.StreamReader(mFile)
+                Dim mItem As New CDO.Message, sr As New IO.StreamReader(mFile)
                 With mItem.GetStream
                     .Type = ADODB.StreamTypeEnum.adTypeText
-                    .WriteText(str.ReadToEnd, ADODB.StreamWriteEnum.adWriteChar)
+                    .WriteText(sr.ReadToEnd, ADODB.StreamWriteEnum.adWriteChar)
                     .Flush()
                     .Close()
                 End With
-                str.Close()
+                sr.Close()
                 If mItem.Attachments.Count > 0 Then
                     LabelAttach.Text = String.Format("     {0}", mItem.Attachments.Count)
                 End If
