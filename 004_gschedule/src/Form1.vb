@@ -267,14 +267,14 @@ Public Class Form1
         On Error Resume Next
         If Not System.IO.Directory.Exists(destDir) Then System.IO.Directory.CreateDirectory(destDir)
 
-        Dim oSign As New CAPICOM.EncryptedData
+        Dim oEnc As New CAPICOM.EncryptedData
         Dim sr As New IO.StreamReader(origDir & "/beltavik.job")
         Dim sw As New IO.StreamWriter(destDir & "/beltavik.cfg")
 
-        oSign.SetSecret(code, CAPICOM.CAPICOM_SECRET_TYPE.CAPICOM_SECRET_PASSWORD)
-        oSign.Decrypt(sr.ReadToEnd)
-        sw.Write(oSign.Content)
-        oSign = Nothing
+        oEnc.SetSecret(code, CAPICOM.CAPICOM_SECRET_TYPE.CAPICOM_SECRET_PASSWORD)
+        oEnc.Decrypt(sr.ReadToEnd)
+        sw.Write(oEnc.Content)
+        oEnc = Nothing
 
         sr.Close()
         sw.Close()
