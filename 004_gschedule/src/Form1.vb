@@ -27,8 +27,7 @@ Public Class Form1
         ' itself, so only one instance polls the database and launches campaigns.
         m = New Threading.Mutex(True, "C9549C12-3A30-486b-9040-2BD058F87722", newInstance)
         If Not newInstance Then
-            Dim p As Process = Diagnostics.Process.GetCurrentProcess()
-            p.Kill()
+            Diagnostics.Process.GetCurrentProcess().Kill()
         End If
         Log("Obtained mutex")
 
