@@ -20,8 +20,8 @@ Public Class WinRegistry
             regKey = root.OpenSubKey(keyName)
             If Not IsNothing(regKey) Then alReturnVals = regKey.GetValue(valueName)
 
-        Catch error_Renamed As Exception
-            err = error_Renamed
+        Catch ex As Exception
+            err = ex
         Finally
             ' Closing in Finally releases the handle even when reading throws.
             If Not IsNothing(regKey) Then regKey.Close()
@@ -40,8 +40,8 @@ Public Class WinRegistry
             ' DWORD and a String as REG_SZ.
             regKey.SetValue(ValueName, ValueSetting)
 
-        Catch error_Renamed As Exception
-            err = error_Renamed
+        Catch ex As Exception
+            err = ex
 
         Finally
 
@@ -57,8 +57,8 @@ Public Class WinRegistry
             ' A missing key still returns True. Only an exception returns False, for example when
             ' the value does not exist.
             If Not IsNothing(regKey) Then regKey.DeleteValue(valueName)
-        Catch error_Renamed As Exception
-            err = error_Renamed
+        Catch ex As Exception
+            err = ex
             returnValue = False
         Finally
             If Not IsNothing(regKey) Then
