@@ -13,12 +13,12 @@ Public Class WinRegistry
 
     Public Shared Function GetValue(ByVal root As Microsoft.Win32.RegistryKey, ByVal keyName As String, ByVal valueName As String, Optional ByRef err As Exception = Nothing) As Object
 
-        Dim alReturnVals As Object = Nothing, regKey As Microsoft.Win32.RegistryKey = Nothing
+        Dim returnValue As Object = Nothing, regKey As Microsoft.Win32.RegistryKey = Nothing
         Try
             ' The key is opened read-only. If it is missing, regKey stays Nothing and the function
             ' returns Nothing.
             regKey = root.OpenSubKey(keyName)
-            If Not IsNothing(regKey) Then alReturnVals = regKey.GetValue(valueName)
+            If Not IsNothing(regKey) Then returnValue = regKey.GetValue(valueName)
 
         Catch ex As Exception
             err = ex
@@ -27,7 +27,7 @@ Public Class WinRegistry
             If Not IsNothing(regKey) Then regKey.Close()
         End Try
 
-        Return alReturnVals
+        Return returnValue
     End Function
 
     Public Shared Sub SetValue(ByVal root As Microsoft.Win32.RegistryKey, ByVal keyName As String, ByVal ValueName As String, ByVal ValueSetting As Object, Optional ByRef err As Exception = Nothing)
