@@ -78,7 +78,7 @@ Public Class FormTechSupport
             ' Create a delegate to this function and telmevio by
             ' passing it to the Invoke method
             Me.Invoke(New SetPercentageCallBack(AddressOf SetProgress), _
-                  New Object() {Convert.ToInt32(percentage)})
+                  New Object() {percentage})
         Else
             ' Same thread, meaning safe to update ui
             Progress.Value = percentage

@@ -95,7 +95,7 @@ Public Class FormWait
     Public Sub SetPercentage(ByVal percentage As Integer)
         If Me.InvokeRequired Then
             Dim MyDelegate As New SetPercentageCallBack(AddressOf SetPercentage)
-            Me.Invoke(MyDelegate, New Object() {Convert.ToInt32(percentage)})
+            Me.Invoke(MyDelegate, New Object() {percentage})
         Else
             Me.Percentage = percentage
         End If
