@@ -319,9 +319,9 @@ Public Class SystemInfo
         ' The first hex digit of EditorPreference selects the format. For example, 131072 is hex
         ' 20000, which gives HTML.
         Select Case Left(Hex(EditorPreference), 1)
-            Case CStr(1) : strTemp = "E-mail format: Plain Text\n"
-            Case CStr(2) : strTemp = "E-mail format: HTML\n"
-            Case CStr(3) : strTemp = "E-mail format: RTF\n"
+            Case "1" : strTemp = "E-mail format: Plain Text\n"
+            Case "2" : strTemp = "E-mail format: HTML\n"
+            Case "3" : strTemp = "E-mail format: RTF\n"
             Case Else : strTemp = "E-mail format: unknown\n"
         End Select
 
