@@ -290,11 +290,10 @@ Public Class SystemInfo
     End Property
 
     Public Shared Function GetIEVersion() As String
-        Dim ieVersion As String = "", szIEVersion As String = "{0} Build {1}"
+        Dim szIEVersion As String = "{0} Build {1}"
         ' A missing value formats as empty text, so with neither value present the result is "
         ' Build ".
-        ieVersion = String.Format(szIEVersion, WinRegistry.GetValue(Microsoft.Win32.Registry.LocalMachine, "Software\Microsoft\Internet Explorer", "Version"), WinRegistry.GetValue(Microsoft.Win32.Registry.LocalMachine, "Software\Microsoft\Internet Explorer", "Build"))
-        Return ieVersion
+        Return String.Format(szIEVersion, WinRegistry.GetValue(Microsoft.Win32.Registry.LocalMachine, "Software\Microsoft\Internet Explorer", "Version"), WinRegistry.GetValue(Microsoft.Win32.Registry.LocalMachine, "Software\Microsoft\Internet Explorer", "Build"))
     End Function
 
     Public Shared Function OutlookPreferredEncoding(ByVal outlookVersion As String) As Long
