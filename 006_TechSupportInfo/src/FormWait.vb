@@ -51,8 +51,7 @@ Public Class FormWait
         ' Calls from other threads are marshalled with a blocking Invoke, so the caller waits
         ' until the UI has changed.
         If Me.InvokeRequired Then
-            Dim MyDelegate As New SetVisibleCallBack(AddressOf Set2Show)
-            Me.Invoke(MyDelegate)
+            Me.Invoke(New SetVisibleCallBack(AddressOf Set2Show))
         Else
             Me.Visible = True
         End If
@@ -61,8 +60,7 @@ Public Class FormWait
 
     Public Sub Set2Hide()
         If Me.InvokeRequired Then
-            Dim MyDelegate As New SetVisibleCallBack(AddressOf Set2Hide)
-            Me.Invoke(MyDelegate)
+            Me.Invoke(New SetVisibleCallBack(AddressOf Set2Hide))
         Else
             Me.Visible = False
         End If
@@ -71,8 +69,7 @@ Public Class FormWait
 
     Public Sub SetTitle(ByVal text As String)
         If Me.InvokeRequired Then
-            Dim MyDelegate As New SetTextCallBack(AddressOf SetTitle)
-            Me.Invoke(MyDelegate, New Object() {text})
+            Me.Invoke(New SetTextCallBack(AddressOf SetTitle), New Object() {text})
         Else
             Me.Text = text
             Me.Refresh()
@@ -82,8 +79,7 @@ Public Class FormWait
 
     Public Sub SetStatusInfo(ByVal text As String)
         If Me.InvokeRequired Then
-            Dim MyDelegate As New SetTextCallBack(AddressOf SetStatusInfo)
-            Me.Invoke(MyDelegate, New Object() {text})
+            Me.Invoke(New SetTextCallBack(AddressOf SetStatusInfo), New Object() {text})
         Else
             Me.info.Text = text
             Me.Refresh()
@@ -94,8 +90,7 @@ Public Class FormWait
 
     Public Sub SetPercentage(ByVal percentage As Integer)
         If Me.InvokeRequired Then
-            Dim MyDelegate As New SetPercentageCallBack(AddressOf SetPercentage)
-            Me.Invoke(MyDelegate, New Object() {percentage})
+            Me.Invoke(New SetPercentageCallBack(AddressOf SetPercentage), New Object() {percentage})
         Else
             Me.Percentage = percentage
         End If
