@@ -456,8 +456,8 @@ Public Class WELLANO_Mail
 
         SaveAttachments()
 
-        Dim SenderName As String
-        Dim PR_ATTACHMENT_CONTENT_ID_W As Integer
+        Dim contentId As String
+        Dim attachNum As Integer
         Dim PR_ATTACH_FLAGS As Integer
         Dim pSM As Redemption.SafeMailItem
         Dim mt As Redemption.MAPITable
@@ -512,12 +512,12 @@ Public Class WELLANO_Mail
 
                 If Not IsNothing(pRow) Then
 
-                    SenderName = pRow.Item(1)
-                    PR_ATTACHMENT_CONTENT_ID_W = pRow.Item(0)
+                    contentId = pRow.Item(1)
+                    attachNum = pRow.Item(0)
 
                     ' Attachments is 1-based while the attach number from the table counts from 0,
                     ' so attach number 0 reads Item(1).
-                    rAtt = m_oMail.Attachments.Item(PR_ATTACHMENT_CONTENT_ID_W + 1)
+                    rAtt = m_oMail.Attachments.Item(attachNum + 1)
 
                     Dim oldPath As String = m_attachPath & "\" & rAtt.FileName
 
@@ -525,7 +525,7 @@ Public Class WELLANO_Mail
 
                     ' An empty content ID gives IndexOf 0 and falls to the plain attachment
                     ' branch. Only an ID found in the HTML makes the file an inline picture.
-                    If m_msg.HTMLBody.IndexOf(SenderName) > 0 Then
+                    If m_msg.HTMLBody.IndexOf(contentId) > 0 Then
 
                         ' ShowPaperClip reads this count, so the loop must finish before the
                         ' paperclip check below.
@@ -533,12 +533,12 @@ Public Class WELLANO_Mail
                         ' Every occurrence of the content ID is replaced by the file name, and the
                         ' related part is registered under that same name. A link such as
                         ' "cid:img1@x" becomes "cid:photo.png" and still resolves.
-                        m_msg.HTMLBody = m_msg.HTMLBody.Replace(SenderName, rAtt.FileName)
+                        m_msg.HTMLBody = m_msg.HTMLBody.Replace(contentId, rAtt.FileName)
                         'embed the pic
                         m_msg.AddRelatedBodyPart(oldPath, rAtt.FileName)
                         ' The sent copy keeps the original HTML, so its attachment must carry the
                         ' original content ID for the picture to show there.
-                        attDoc.Fields(&H3712001E) = SenderName
+                        attDoc.Fields(&H3712001E) = contentId
                     Else
                         If File.Exists(oldPath) Then
                             m_msg.AddAttachment(oldPath)
@@ -600,8 +600,8 @@ Public Class WELLANO_Mail
 
         SaveAttachments()
 
-        Dim SenderName As String
-        Dim PR_ATTACHMENT_CONTENT_ID_W As Integer
+        Dim contentId As String
+        Dim attachNum As Integer
         Dim pSM As Redemption.SafeMailItem
         Dim mt As Redemption.MAPITable
         Dim pRow As Object
@@ -626,16 +626,16 @@ Public Class WELLANO_Mail
                 pRow = mt.GetRow
                 If Not IsNothing(pRow) Then
 
-                    SenderName = pRow.Item(1)
-                    PR_ATTACHMENT_CONTENT_ID_W = pRow.Item(0)
+                    contentId = pRow.Item(1)
+                    attachNum = pRow.Item(0)
 
-                    rAtt = m_oMail.Attachments.Item(PR_ATTACHMENT_CONTENT_ID_W + 1)
+                    rAtt = m_oMail.Attachments.Item(attachNum + 1)
 
                     Dim oldPath As String = m_attachPath & "\" & rAtt.FileName
-                    If m_msg.HTMLBody.IndexOf(SenderName) > 0 Then
+                    If m_msg.HTMLBody.IndexOf(contentId) > 0 Then
 
                         m_embedPicCount += 1
-                        m_msg.HTMLBody = m_msg.HTMLBody.Replace(SenderName, rAtt.FileName)
+                        m_msg.HTMLBody = m_msg.HTMLBody.Replace(contentId, rAtt.FileName)
                         'embed the pic
                         m_msg.AddRelatedBodyPart(oldPath, rAtt.FileName)
                     Else
