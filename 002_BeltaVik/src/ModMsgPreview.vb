@@ -10,7 +10,7 @@ Module ModMsgPreview
     ''' </summary>
     Sub PreviewMessage(ByVal OutlookApp As MSOutlook.Application)
         Dim nVersion As Integer = GM_OutlookUtil.GetOutlookVersion(OutlookApp.Version)
-        If nVersion >= 4 Then
+        If nVersion >= GM_OutlookUtil.OutlookVersion.Outlook2007 Then
             PreviewMsg2007(OutlookApp)
         Else
             PreviewMsg(OutlookApp)
@@ -58,11 +58,11 @@ Module ModMsgPreview
         Dim oAttachment As MSOutlook.Attachment = Nothing
         Dim oRedAttachment As Redemption.Attachment = Nothing
 
-        Dim iTag As Integer
+        Dim iEmbedPicCount As Integer
         Dim sCid As String
         Dim Row As Object
         Dim iRow As Integer
-        Dim iHtmlSize As Long
+        Dim iBackgroundPos As Long
 
         Dim aArgs(1) As Object
 
@@ -94,10 +94,10 @@ Module ModMsgPreview
                     sOleFile = sAttachDir & "\" & oAttachment.FileName
                     oRedAttachment = oRedDest.Attachments.Add(sOleFile)
 
-                    ' Only attachments whose id appears in the body count toward iTag. The id is
-                    ' replaced by the file name and stored back on the new attachment.
+                    ' Only attachments whose id appears in the body count toward iEmbedPicCount. The
+                    ' id is replaced by the file name and stored back on the new attachment.
                     If oDestMail.HTMLBody.IndexOf(sCid) > 0 Then
-                        iTag += 1
+                        iEmbedPicCount += 1
                         oDestMail.HTMLBody = oDestMail.HTMLBody.Replace(sCid, oAttachment.FileName)
                         oRedAttachment.Fields(&H3712001E) = sCid
                     End If
@@ -115,7 +115,7 @@ Module ModMsgPreview
 
 
         If oSrcMail.Attachments.Count > 0 Then
-            If oSrcMail.Attachments.Count <= iTag Then
+            If oSrcMail.Attachments.Count <= iEmbedPicCount Then
                 'If all embedded objects find their attachments, hide the table and the inline attachments
                 Dim id As Integer = oRedDest.GetIDsFromNames("{00062008-0000-0000-C000-000000000046}", &H8514)
                 id = id Or 11
@@ -128,9 +128,9 @@ Module ModMsgPreview
         GM_OutlookUtil.Nil(oRedDest)
 
         'Fix missing picture
-        iHtmlSize = oDestMail.HTMLBody.IndexOf("background=cid:")
+        iBackgroundPos = oDestMail.HTMLBody.IndexOf("background=cid:")
         ' This runs after SaveAs, so it changes only oDestMail, not sOutputFile.
-        If iHtmlSize > 0 Then
+        If iBackgroundPos > 0 Then
             '"background=cid:1da8aab300c59015@net"
             oAttachment = oSrcMail.Attachments.Item(oSrcMail.Attachments.Count)
             ' The background image is taken to be the last attachment; its cid reference gets
