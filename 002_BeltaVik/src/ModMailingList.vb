@@ -42,17 +42,17 @@ Module ModMailingList
 
         ' This flag fills the second placeholder of CONNECT_CSV, after the directory, as "Yes" or
         ' "No".
-        Dim bHasHeader As String = "Yes"
+        Dim sHasHeader As String = "Yes"
         hasHeader = True
         If ModMailingList.HasHeader(mailingListFile) = False Then
-            bHasHeader = "No"
+            sHasHeader = "No"
             hasHeader = False
         End If
         sDir = Path.GetDirectoryName(mailingListFile)
         fname = Path.GetFileName(mailingListFile)
 
         'Create the OLE DB connection string for the text driver
-        Dim connectionStr As String = String.Format(My.Settings.CONNECT_CSV, sDir, bHasHeader)
+        Dim connectionStr As String = String.Format(My.Settings.CONNECT_CSV, sDir, sHasHeader)
 
         'Create the SQL command
         Dim sqlStr As String = String.Format("SELECT COUNT(*) FROM [{0}]", fname)
@@ -135,7 +135,7 @@ Module ModMailingList
         Dim sParseLine As String, fileCounter As Integer
 
         Dim sPath As String = Path.GetDirectoryName(mailingList)
-        Dim sFiNme As String
+        Dim sPiecePath As String
         Dim sFiName As String = Path.GetFileNameWithoutExtension(mailingList)
         Dim sExt As String = Path.GetExtension(mailingList)
 
@@ -146,9 +146,9 @@ Module ModMailingList
         Do
             fileCounter += 1
             'Create new file name
-            sFiNme = sPath + "\" + sFiName + "_" + fileCounter.ToString() + sExt
-            arr.Add(sFiNme)
-            Dim sW As New StreamWriter(sFiNme)
+            sPiecePath = sPath + "\" + sFiName + "_" + fileCounter.ToString() + sExt
+            arr.Add(sPiecePath)
+            Dim sW As New StreamWriter(sPiecePath)
             sW.AutoFlush = True
             'If has header line, make sure each of the pieces has the header line
             iCounter = 0
@@ -191,7 +191,7 @@ Module ModMailingList
         Dim iCounter As Integer, iTotalLoop As Integer
 
         Dim sPath As String = Path.GetDirectoryName(mailingList)
-        Dim sFiNme As String
+        Dim sPiecePath As String
         Dim fileCounter As Integer
         Dim sFiName As String = Path.GetFileNameWithoutExtension(mailingList)
         Dim sExt As String = Path.GetExtension(mailingList)
@@ -200,9 +200,9 @@ Module ModMailingList
         Do
             fileCounter += 1
             'Create new file name
-            sFiNme = sPath + "\" + sFiName + "_" + fileCounter.ToString() + sExt
-            arr.Add(sFiNme)
-            Dim sW As New StreamWriter(sFiNme)
+            sPiecePath = sPath + "\" + sFiName + "_" + fileCounter.ToString() + sExt
+            arr.Add(sPiecePath)
+            Dim sW As New StreamWriter(sPiecePath)
             sW.AutoFlush = True
             iCounter = 0
             While iCounter < iRecPerFile
