@@ -73,9 +73,7 @@ Module ModMailingList
         connection.Close()
 
         Dim dr As DataRow = table.Rows(0)
-        Dim i As Integer = Integer.Parse(dr(0))
-
-        Return i
+        Return Integer.Parse(dr(0))
 
     End Function
 
