@@ -83,7 +83,7 @@ Friend Class WELLANO_HtmlSourceEdit
   End Sub
 
 
-  Private Sub myTextEditor_Change() Handles m_oTextEditor.Change
+  Private Sub m_oTextEditor_Change() Handles m_oTextEditor.Change
     ' Each change rewrites the whole HTMLBody from the editor text.
     m_oMail.HTMLBody = m_oTextEditor.Text
   End Sub
