@@ -674,7 +674,7 @@ Public Class WELLANO_Mail
 
         ' -1 reads the whole stream. SetMailProperties has to run first so its headers are in this
         ' text.
-        Dim Data As String = m_msg.GetStream.ReadText(-1).ToString
+        Dim Data As String = m_msg.GetStream.ReadText(-1)
         ' This overwrites any existing file at the output path.
         Dim objWriter As New System.IO.StreamWriter(m_path & "\" & m_filename)
 
