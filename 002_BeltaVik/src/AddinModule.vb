@@ -51,10 +51,10 @@ Partial Public Class AddinModule
 
     Private Sub adxOutlookEvents_InspectorActivate(ByVal sender As Object, ByVal inspector As Object, ByVal folderName As String) Handles adxOutlookEvents.InspectorActivate
         On Error Resume Next
-        ' The ribbon drop-down serves versions that GetOutlookVersion reports as 4 or higher;
+        ' The ribbon drop-down serves versions GetOutlookVersion reports as Outlook2007 or later;
         ' older versions use the command bar list. On Error Resume Next means a failing step
         ' skips only that statement, not the rest of the handler.
-        If CInt(BeltaVikHelp.GM_OutlookUtil.GetOutlookVersion(OutlookApp.Version)) >= 4 Then
+        If BeltaVikHelp.GM_OutlookUtil.GetOutlookVersion(OutlookApp.Version) >= BeltaVikHelp.GM_OutlookUtil.OutlookVersion.Outlook2007 Then
             Call ModMenuCmd.InspectorActivate2007(inspector, FrequentPhaseDropDown)
         Else
             Call ModMenuCmd.InspectorActivate(inspector, ITagsCommandBarDropDownList)
