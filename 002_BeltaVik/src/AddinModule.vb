@@ -100,7 +100,7 @@ Partial Public Class AddinModule
 
     Private Sub FrequentPhaseDropDown_OnAction(ByVal sender As Object, ByVal Control As AddinExpress.MSO.IRibbonControl, ByVal selectedId As String, ByVal selectedIndex As Integer) Handles FrequentPhaseDropDown.OnAction
         On Error Resume Next
-        Dim formatMenu As Object
+        Dim editMenu As Object
         Dim oInspector As Outlook.Inspector
         Dim selItem As AddinExpress.MSO.ADXRibbonItem
         selItem = FrequentPhaseDropDown.Items.Item(selectedIndex)
@@ -116,12 +116,12 @@ Partial Public Class AddinModule
             My.Computer.Clipboard.SetText("#" + selItem.Caption + "#")
         End If
         oInspector = OutlookApp.ActiveInspector()
-        formatMenu = oInspector.CommandBars.ActiveMenuBar.Controls.Item("Edit")
+        editMenu = oInspector.CommandBars.ActiveMenuBar.Controls.Item("Edit")
         ' Executes the built-in control with ID 22 on the inspector's Edit menu to paste the
         ' clipboard at the cursor. If the menu or control is missing, On Error Resume Next
         ' silently skips the paste.
-        formatMenu.CommandBar.FindControl(, 22).Execute()
-        formatMenu = Nothing
+        editMenu.CommandBar.FindControl(, 22).Execute()
+        editMenu = Nothing
         oInspector = Nothing
     End Sub
 
@@ -263,7 +263,7 @@ Partial Public Class AddinModule
     Private Sub ITagsCommandBarDropDownList_Change(ByVal sender As Object) Handles ITagsCommandBarDropDownList.Change
         On Error Resume Next
 
-        Dim fmtMenu As Object
+        Dim editMenu As Object
         Dim oInspector As Outlook.Inspector
         Dim freqText As String
         Dim SelIndex As Integer
@@ -280,9 +280,9 @@ Partial Public Class AddinModule
             My.Computer.Clipboard.SetText("#" + freqText + "#")
         End If
         oInspector = OutlookApp.ActiveInspector()
-        fmtMenu = oInspector.CommandBars.ActiveMenuBar.Controls.Item("Edit")
-        fmtMenu.CommandBar.FindControl(, 22).Execute()
-        fmtMenu = Nothing
+        editMenu = oInspector.CommandBars.ActiveMenuBar.Controls.Item("Edit")
+        editMenu.CommandBar.FindControl(, 22).Execute()
+        editMenu = Nothing
         oInspector = Nothing
 
     End Sub
