@@ -218,7 +218,7 @@ Partial Public Class AddinModule
         ModMenuCmd.SendBeltaVikLater(OutlookApp.ActiveInspector)
     End Sub
 
-    Private Sub SendBeltaVikRibbonSplitButton_OnClick(ByVal sender As Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles SendBeltaVikRibbonButton.OnClick
+    Private Sub SendBeltaVikRibbonButton_OnClick(ByVal sender As Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles SendBeltaVikRibbonButton.OnClick
         ModMenuCmd.SendBeltaVik(OutlookApp.ActiveInspector)
     End Sub
 
