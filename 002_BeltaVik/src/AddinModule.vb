@@ -360,10 +360,10 @@ Partial Public Class AddinModule
     End Sub
 
     Private Sub MenuReportByDateButton_Click(ByVal sender As Object) Handles MenuReportByDateButton.Click
-        Dim httpReport As FormReportsByDate
+        Dim frmReports As FormReportsByDate
         Try
-            httpReport = New FormReportsByDate
-            httpReport.ShowDialog()
+            frmReports = New FormReportsByDate
+            frmReports.ShowDialog()
         Catch ex As System.Exception
             WELLANO_Config.runtime.log(ex.ToString)
         End Try
