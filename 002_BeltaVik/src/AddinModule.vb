@@ -377,7 +377,7 @@ Partial Public Class AddinModule
         Dim input As New FormInput("Delivery Reports", "Entries per page", "Enter the number of delivery status entries shown per page" + vbCrLf _
                                     + "Maximum allow: " + CStr(obj.m_maxReportPerPage) + vbCrLf + vbCrLf + "This setting will be applied the next time you run BeltaVik.")
         If input.ShowDialog() = DialogResult.OK Then
-            obj.m_reportPerPage = System.Convert.ToInt32(input.str)
+            obj.m_reportPerPage = System.Convert.ToInt32(input.InputText)
         End If
 
         ' Out-of-range values are rejected without saving. For example, with a maximum of 100,

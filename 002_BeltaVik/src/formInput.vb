@@ -38,7 +38,7 @@ Public Class FormInput
     ''' Nothing until OK is clicked and stays Nothing after Cancel, so check the dialog result
     ''' before reading it.
     ''' </summary>
-    Public ReadOnly Property str As String
+    Public ReadOnly Property InputText As String
         Get
             Return inputStr
         End Get
