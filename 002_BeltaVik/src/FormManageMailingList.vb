@@ -479,7 +479,7 @@ ExcludeFailed:
         MailingListExt = IO.Path.GetExtension(SplitListFilePathTextBox.Text)
         Dim FileCount As Integer
         Dim LineCount As Integer
-        Dim SrtReader As New IO.StreamReader(SplitListFilePathTextBox.Text)
+        Dim listReader As New IO.StreamReader(SplitListFilePathTextBox.Text)
         Dim FileOut As String
         Dim swrite As IO.StreamWriter = Nothing
         Try
@@ -495,17 +495,17 @@ ExcludeFailed:
                 ' and 50 lines, i.e. the rounded-up quotient of Total by PerFile.
                 For L As Integer = 0 To PerFile - 1
                     LineCount += 1
-                    If SrtReader.EndOfStream = True Then
+                    If listReader.EndOfStream = True Then
                         Exit For
                     End If
-                    swrite.WriteLine(SrtReader.ReadLine)
+                    swrite.WriteLine(listReader.ReadLine)
                 Next
                 swrite.Close()
             Loop Until LineCount >= Total
         Finally
             ' Also when a part cannot be created or written: both files and the cursor are released.
             If swrite IsNot Nothing Then swrite.Close()
-            SrtReader.Close()
+            listReader.Close()
             Me.Cursor = Cursors.Default
         End Try
         MessageBox.Show(FileCount.ToString & " smaller files has been created", "Information", MessageBoxButtons.OK, MessageBoxIcon.Information)
