@@ -459,7 +459,7 @@ ExcludeFailed:
         Dim Total As Integer
         Integer.TryParse(SplitListNumRecPerFileTextBox.Text, PerFile)
         Integer.TryParse(SplitListTotalRecTextBox.Text, Total)
-        Dim MailingList As String
+        Dim MailingListFolder As String
         Dim MailingListExt As String
         Dim MailingListBase As String
         ' PerFile must be below Total, so at least two files are produced. This check runs first,
@@ -474,7 +474,7 @@ ExcludeFailed:
             Return
         End If
         Me.Cursor = Cursors.WaitCursor
-        MailingList = IO.Path.GetDirectoryName(SplitListFilePathTextBox.Text)
+        MailingListFolder = IO.Path.GetDirectoryName(SplitListFilePathTextBox.Text)
         MailingListBase = IO.Path.GetFileNameWithoutExtension(SplitListFilePathTextBox.Text)
         MailingListExt = IO.Path.GetExtension(SplitListFilePathTextBox.Text)
         Dim FileCount As Integer
@@ -487,7 +487,7 @@ ExcludeFailed:
                 FileCount += 1
                 ' A master list C:\lists\list.txt gives C:\lists\list_1.txt, list_2.txt and so on. An
                 ' existing file with the same name is overwritten.
-                FileOut = MailingList & "\" & MailingListBase & "_" & FileCount.ToString & MailingListExt
+                FileOut = MailingListFolder & "\" & MailingListBase & "_" & FileCount.ToString & MailingListExt
                 swrite = New IO.StreamWriter(FileOut)
                 swrite.AutoFlush = True
                 ' The counter rises even when the reader is at its end, so the outer loop always
