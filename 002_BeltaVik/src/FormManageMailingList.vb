@@ -266,22 +266,22 @@ SaveFailed:
             Me.Cursor = Cursors.WaitCursor
             Dim Table As DataTable = LoadMasterList(Me.MasterListTextBox.Text)
             Dim Row As DataGridViewRow
-            Dim [rem] As String
+            Dim entry As String
 
             ' A black list entry that fails (such as the grid's empty new row) is skipped.
             On Error Resume Next
             For Each Row In BlackListView.Rows
-                [rem] = Trim(Row.Cells(0).Value)
+                entry = Trim(Row.Cells(0).Value)
                 ' A "*" in a black list entry becomes the "%" wildcard of DataTable LIKE. So
                 ' "*@example.org" removes every address ending in that domain.
-                [rem] = [rem].Replace("*", "%")
-                If [rem].Length > 0 Then
+                entry = entry.Replace("*", "%")
+                If entry.Length > 0 Then
                     ' Single quotes are doubled to keep the entry a valid filter literal. The
                     ' filter is case-insensitive by default, so the match ignores letter case.
-                    Dim Code As String = String.Format("[F1] LIKE '{0}'", [rem].Replace("'", "''"))
+                    Dim filter As String = String.Format("[F1] LIKE '{0}'", entry.Replace("'", "''"))
                     ' Select returns a separate array, so removing its rows from the table does
                     ' not disturb this loop.
-                    Dim found() As DataRow = Table.Select(Code)
+                    Dim found() As DataRow = Table.Select(filter)
                     For Each foundRow As DataRow In found
                         Table.Rows.Remove(foundRow)
                     Next
@@ -363,15 +363,15 @@ ExcludeFailed:
         Dim Table As DataTable = DirectCast(Me.RemDuplicateListView.DataSource, DataTable)
         Me.Cursor = Cursors.WaitCursor
         Dim Row As DataGridViewRow
-        Dim [rem] As String
+        Dim address As String
 
         Dim n As Integer
 
         ' Rows are removed inside the loop, so it walks a copy of the row list.
         For Each Row In New ArrayList(RemDuplicateListView.Rows)
-            [rem] = Trim(Row.Cells(0).Value)
-            Dim Code As String = String.Format("[F1] LIKE '{0}'", [rem].Replace("'", "''"))
-            Dim found() As DataRow = Table.Select(Code)
+            address = Trim(Row.Cells(0).Value)
+            Dim filter As String = String.Format("[F1] LIKE '{0}'", address.Replace("'", "''"))
+            Dim found() As DataRow = Table.Select(filter)
             ' The loop starts at 1, so the first match stays and only later copies are removed.
             ' With no "*" translation here, the address itself is used as the LIKE pattern.
             For n = 1 To found.Length - 1
