@@ -243,7 +243,7 @@ SaveFailed:
         Dim totalW As Integer = BlackListView.Width
         Dim headerW As Integer = BlackListView.RowHeadersWidth
         ' The single column takes the whole width left after the row header and margins.
-        Dim colW As Integer = CInt(totalW - (headerW + BlackListView.Margin.Left + BlackListView.Margin.Right))
+        Dim colW As Integer = totalW - (headerW + BlackListView.Margin.Left + BlackListView.Margin.Right)
         BlackListView.Columns(0).Width = colW
     End Sub
 
@@ -338,7 +338,7 @@ ExcludeFailed:
         Dim totalW As Integer = RemDuplicateListView.Width
         Dim headerW As Integer = RemDuplicateListView.RowHeadersWidth
         ' The single column takes the whole width left after the row header and margins.
-        Dim colW As Integer = CInt(totalW - (headerW + RemDuplicateListView.Margin.Left + RemDuplicateListView.Margin.Right))
+        Dim colW As Integer = totalW - (headerW + RemDuplicateListView.Margin.Left + RemDuplicateListView.Margin.Right)
         RemDuplicateListView.Columns(0).Width = colW
     End Sub
 
