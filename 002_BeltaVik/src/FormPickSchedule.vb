@@ -216,13 +216,13 @@ Public Class FormPickSchedule
 
                     m_waitScreen = New FormWait(True)
                     With m_waitScreen
-                        Dim scheduleStr As New scheduleStruct
-                        scheduleStr.nEmail = nEmail
-                        scheduleStr.nTotalEmail = nTotalEmail
-                        scheduleStr.scheduleDate = scheduleDate
-                        scheduleStr.nInterval = nInterval
-                        scheduleStr.campaignName = TextBoxCampaignName.Text
-                        .doWorkArg = scheduleStr
+                        Dim scheduleArg As New scheduleStruct
+                        scheduleArg.nEmail = nEmail
+                        scheduleArg.nTotalEmail = nTotalEmail
+                        scheduleArg.scheduleDate = scheduleDate
+                        scheduleArg.nInterval = nInterval
+                        scheduleArg.campaignName = TextBoxCampaignName.Text
+                        .doWorkArg = scheduleArg
 
                         AddHandler .worker.DoWork, AddressOf AutoSchedule
                         AddHandler .worker.RunWorkerCompleted, AddressOf AutoScheduleCompleted
