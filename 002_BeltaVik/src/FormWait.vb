@@ -84,7 +84,7 @@ Public Class FormWait
     Public Sub SetPercentage(ByVal percentage As Integer)
         If Me.InvokeRequired Then
             Dim d As New SetPercentageCallBack(AddressOf SetPercentage)
-            Me.Invoke(d, New Object() {CType(percentage, Integer)})
+            Me.Invoke(d, New Object() {percentage})
         Else
             Me.Percentage = percentage
         End If
